@@ -1,0 +1,4 @@
+Partial Class MVConfig
+    Inherits System.Windows.Forms.Form
+
+End Class
