@@ -1067,6 +1067,7 @@ Partial Class MVConfig
         'cboNumCHBPoints
         '
         Me.cboNumCHBPoints.FormattingEnabled = True
+        Me.cboNumCHBPoints.Items.AddRange(New Object() {"2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "27", "28", "29", "30", "31", "32"})
         Me.cboNumCHBPoints.Location = New System.Drawing.Point(487, 43)
         Me.cboNumCHBPoints.Margin = New System.Windows.Forms.Padding(4)
         Me.cboNumCHBPoints.Name = "cboNumCHBPoints"

@@ -249,6 +249,7 @@ Partial Class MVConfig
         'cboNumPV2Points
         '
         Me.cboNumPV2Points.FormattingEnabled = True
+        Me.cboNumPV2Points.Items.AddRange(New Object() {"2", "3", "4", "5", "6", "7", "8"})
         Me.cboNumPV2Points.Location = New System.Drawing.Point(487, 43)
         Me.cboNumPV2Points.Margin = New System.Windows.Forms.Padding(4)
         Me.cboNumPV2Points.Name = "cboNumPV2Points"
@@ -268,7 +269,7 @@ Partial Class MVConfig
         'cboNumPriPoints
         '
         Me.cboNumPriPoints.FormattingEnabled = True
-        Me.cboNumPriPoints.Items.AddRange(New Object() {"None"})
+        Me.cboNumPriPoints.Items.AddRange(New Object() {"2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24", "25", "26", "27", "28", "29", "30", "31", "32"})
         Me.cboNumPriPoints.Location = New System.Drawing.Point(293, 43)
         Me.cboNumPriPoints.Margin = New System.Windows.Forms.Padding(4)
         Me.cboNumPriPoints.Name = "cboNumPriPoints"

@@ -479,7 +479,7 @@ Partial Public Class MVConfig
                 Exit Do
             End If
             frmActStat.close_retry(code)
-            If ErrorAction = MVStartup.ERROR_ACTIONS.EA_CANCEL Then
+            If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                 Exit Sub
             End If
         Loop
@@ -508,7 +508,7 @@ Partial Public Class MVConfig
                 Exit Do
             End If
             frmActStat.close_retry(code)
-            If ErrorAction = MVStartup.ERROR_ACTIONS.EA_CANCEL Then
+            If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                 Exit Sub
             End If
         Loop
@@ -544,7 +544,7 @@ Partial Public Class MVConfig
                 Exit Do
             End If
             frmActStat.close_retry(code)
-            If ErrorAction = MVStartup.ERROR_ACTIONS.EA_CANCEL Then
+            If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                 Exit Sub
             End If
         Loop
@@ -569,7 +569,7 @@ Partial Public Class MVConfig
                 Exit Do
             End If
             frmActStat.close_retry(code)
-            If ErrorAction = MVStartup.ERROR_ACTIONS.EA_CANCEL Then
+            If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                 Exit Sub
             End If
         Loop
@@ -582,7 +582,7 @@ Partial Public Class MVConfig
                 Exit Do
             End If
             frmActStat.close_retry(code)
-            If ErrorAction = MVStartup.ERROR_ACTIONS.EA_CANCEL Then
+            If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                 Exit Sub
             End If
         Loop

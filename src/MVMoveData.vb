@@ -789,9 +789,9 @@ Module MVMoveData
 
         Try
             Dim objExcelType As Type
-            ' With throwOnError True, a missing Excel registration raises here. The method then
-            ' exits before any Excel object exists.
-            objExcelType = Type.GetTypeFromProgID("Excel.Application", True)
+            ' CreateObject raises when no Excel is registered. The method then exits before the
+            ' workbook is made.
+            objExcelType = CreateObject("Excel.Application").GetType()
         Catch urex As Exception
             TypeStr = urex.Message
             MVStatus.show_error("Excel is not installed", 0)

@@ -1064,7 +1064,10 @@ Public Class MVStartup
             Dim ff As Integer = 1
             ' Also registers the same bytes with GDI for this process. ff receives the number of
             ' fonts added.
-            AddFontMemResourceEx(fontPointer, fontdata.Length, 0, ff)
+            Try
+                AddFontMemResourceEx(fontPointer, fontdata.Length, 0, ff)
+            Catch ex As DllNotFoundException
+            End Try
             Marshal.FreeHGlobal(fontPointer)
         Next LoopCnt
 

@@ -15,29 +15,29 @@ Partial Module MVUtilities
         Dim temp As Integer
 
         'remove extra tabs from configure tabs
-        If MVConfig.tabConfigure.TabPages.Contains(AdvTab_2) Then MVConfig.tabConfigure.TabPages.Remove(AdvTab_2)
+        If MVConfig.tabConfigure.TabPages.Contains(MVConfig.AdvFeatures_2) Then MVConfig.tabConfigure.TabPages.Remove(MVConfig.AdvFeatures_2)
 
         If MeterType_TEMP() Then
-            If MVConfig.tabConfigure.TabPages.Contains(ProgTab) = True Then
-                MVConfig.tabConfigure.TabPages.Remove(ProgTab)
+            If MVConfig.tabConfigure.TabPages.Contains(MVConfig.Programming) = True Then
+                MVConfig.tabConfigure.TabPages.Remove(MVConfig.Programming)
             End If
         Else
             'check if tab is present and if so remove so not to duplicate
-            If MVConfig.tabConfigure.TabPages.Contains(ProgTab) = False Then
+            If MVConfig.tabConfigure.TabPages.Contains(MVConfig.Programming) = False Then
                 ' When ProgTab is missing, RelaysTab and AdvTab are pulled out and re-added
                 ' behind it, so the collection always ends in the order ProgTab, RelaysTab,
                 ' AdvTab.
-                If MVConfig.tabConfigure.TabPages.Contains(RelaysTab) Then MVConfig.tabConfigure.TabPages.Remove(RelaysTab)
-                If MVConfig.tabConfigure.TabPages.Contains(AdvTab) Then MVConfig.tabConfigure.TabPages.Remove(AdvTab)
-                MVConfig.tabConfigure.TabPages.Add(ProgTab)
-                MVConfig.tabConfigure.TabPages.Add(RelaysTab)
-                MVConfig.tabConfigure.TabPages.Add(AdvTab)
+                If MVConfig.tabConfigure.TabPages.Contains(MVConfig.lblRelayTab) Then MVConfig.tabConfigure.TabPages.Remove(MVConfig.lblRelayTab)
+                If MVConfig.tabConfigure.TabPages.Contains(MVConfig.AdvFeatures) Then MVConfig.tabConfigure.TabPages.Remove(MVConfig.AdvFeatures)
+                MVConfig.tabConfigure.TabPages.Add(MVConfig.Programming)
+                MVConfig.tabConfigure.TabPages.Add(MVConfig.lblRelayTab)
+                MVConfig.tabConfigure.TabPages.Add(MVConfig.AdvFeatures)
             End If
         End If
         'check for batch control
         If MeterType_BATCH() = False Then
             'remove tab if needed
-            If MVConfig.tabRelays.TabPages.Contains(RelayBatchTab) Then MVConfig.tabRelays.TabPages.Remove(RelayBatchTab)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.RelayBatch) Then MVConfig.tabRelays.TabPages.Remove(MVConfig.RelayBatch)
             If MeterType_TEMP() Then
                 ' Tabs are renamed by position, and the position depends on the order built
                 ' above. Removing ProgTab moves the later pages up one place, and any change
@@ -47,32 +47,32 @@ Partial Module MVUtilities
                 MVConfig.tabConfigure.TabPages(2).Text = "Relays"
             End If
 
-            If MVConfig.tabRelays.TabPages.Contains(RelayTab1_4) = False Then
-                MVConfig.tabRelays.TabPages.Add(RelayTab1_4)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.Relays_1_4) = False Then
+                MVConfig.tabRelays.TabPages.Add(MVConfig.Relays_1_4)
             End If
         Else
             ' Removing the 1-4 and 5-8 pages and then adding the batch page first leaves the
             ' order batch, 1-4, then 5-8 if the relay count check below adds it back.
-            If MVConfig.tabRelays.TabPages.Contains(RelayTab1_4) Then MVConfig.tabRelays.TabPages.Remove(RelayTab1_4)
-            If MVConfig.tabRelays.TabPages.Contains(RelayTab5_8) Then MVConfig.tabRelays.TabPages.Remove(RelayTab5_8)
-            If MVConfig.tabRelays.TabPages.Contains(RelayBatchTab) = False Then
-                MVConfig.tabRelays.TabPages.Add(RelayBatchTab)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.Relays_1_4) Then MVConfig.tabRelays.TabPages.Remove(MVConfig.Relays_1_4)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.Relays_5_8) Then MVConfig.tabRelays.TabPages.Remove(MVConfig.Relays_5_8)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.RelayBatch) = False Then
+                MVConfig.tabRelays.TabPages.Add(MVConfig.RelayBatch)
             End If
             ' Index 2 is the relays page position in the order that includes ProgTab.
             MVConfig.tabConfigure.TabPages(2).Text = "Batch Control"
 
-            If MVConfig.tabRelays.TabPages.Contains(RelayTab1_4) = False Then
-                MVConfig.tabRelays.TabPages.Add(RelayTab1_4)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.Relays_1_4) = False Then
+                MVConfig.tabRelays.TabPages.Add(MVConfig.Relays_1_4)
             End If
         End If
         'add 5-8 tab if needed
         If RelayCount <> 8 Then
-            If MVConfig.tabRelays.TabPages.Contains(RelayTab5_8) = True Then
-                MVConfig.tabRelays.TabPages.Remove(RelayTab5_8)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.Relays_5_8) = True Then
+                MVConfig.tabRelays.TabPages.Remove(MVConfig.Relays_5_8)
             End If
         Else
-            If MVConfig.tabRelays.TabPages.Contains(RelayTab5_8) = False Then
-                MVConfig.tabRelays.TabPages.Add(RelayTab5_8)
+            If MVConfig.tabRelays.TabPages.Contains(MVConfig.Relays_5_8) = False Then
+                MVConfig.tabRelays.TabPages.Add(MVConfig.Relays_5_8)
             End If
         End If
 

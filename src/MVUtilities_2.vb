@@ -1550,7 +1550,7 @@ Module MVUtilities_2
 
     ' If no entry in MeterTypeArray matches, the current selection is left unchanged.
     For i = 0 To (MeterTypeArray.Length - 1)
-      If MeterTypeArray(i).TELNODORModel = locMeterDisp Then
+      If MeterTypeArray(i).PDCModel = locMeterDisp Then
         MVStartup.cboMeterType.SelectedIndex = i
         Exit For
       End If
@@ -1613,16 +1613,16 @@ Module MVUtilities_2
     locMeterDisp = "PD" & locMeterModel.ToString
 
     'see if meter selection is OK for selection
-    If (MeterTypeArray(MVStartup.cboMeterType.SelectedIndex).TELNODORModel = "PD6400") And _
+    If (MeterTypeArray(MVStartup.cboMeterType.SelectedIndex).PDCModel = "PD6400") And _
        (locMeterDisp = "PD6400") Then
       locMAType = True
-    ElseIf (MeterTypeArray(MVStartup.cboMeterType.SelectedIndex).TELNODORModel = "DEMO") Then
+    ElseIf (MeterTypeArray(MVStartup.cboMeterType.SelectedIndex).PDCModel = "DEMO") Then
       sReqString = "Sfwr ID"
       i = get_dataframe_index(sReqString)                   'get data index
       If (ActiveData(i).StrValue = "07") And (Mid(ActiveData(i + 1).StrValue, 1, 1) = "0") Then
         locMAType = True         'handle demo meter
       End If
-    ElseIf (MeterTypeArray(MVStartup.cboMeterType.SelectedIndex).TELNODORModel = locMeterDisp) Then
+    ElseIf (MeterTypeArray(MVStartup.cboMeterType.SelectedIndex).PDCModel = locMeterDisp) Then
       locMAType = True
     Else
       ' A mismatch shows "Error" in the combo and returns False. The DEMO branch returns False
@@ -1834,7 +1834,7 @@ Module MVUtilities_2
     MeterType_PV = False
     ' Meter-type bits are tested against the low byte and feature bits against the high byte
     ' (&HFF00). A flag constant placed in the wrong byte always tests False.
-    If ((MeterTypeMask And &HFF And meType_PV_1) <> 0) Then
+    If ((MeterTypeMask And &HFF And MF.b_PV) <> 0) Then
       MeterType_PV = True
     End If
   End Function
@@ -1842,7 +1842,7 @@ Module MVUtilities_2
   Public Function MeterType_PROC() As Boolean
     'check for process meter
     MeterType_PROC = False
-    If ((MeterTypeMask And &HFF And meType_PROC_2) <> 0) Then
+    If ((MeterTypeMask And &HFF And MF.b_PROC) <> 0) Then
       MeterType_PROC = True
     End If
   End Function
@@ -1850,7 +1850,7 @@ Module MVUtilities_2
   Public Function MeterType_PULSE() As Boolean
     'check for pulse meters
     MeterType_PULSE = False
-    If ((MeterTypeMask And &HFF And meType_PULSE_4) <> 0) Then
+    If ((MeterTypeMask And &HFF And MF.b_PULSE) <> 0) Then
       MeterType_PULSE = True
     End If
   End Function
@@ -1858,7 +1858,7 @@ Module MVUtilities_2
   Public Function MeterType_TEMP() As Boolean
     'check for temp meters
     MeterType_TEMP = False
-    If ((MeterTypeMask And &HFF And meType_TEMP_16) <> 0) Then
+    If ((MeterTypeMask And &HFF And MF.b_TEMP) <> 0) Then
       MeterType_TEMP = True
     End If
   End Function
@@ -1866,7 +1866,7 @@ Module MVUtilities_2
   Public Function MeterType_STRAIN() As Boolean
     'check for strain meters
     MeterType_STRAIN = False
-    If ((MeterTypeMask And &HFF And meType_STRAIN_8) <> 0) Then
+    If ((MeterTypeMask And &HFF And MF.b_STRAIN) <> 0) Then
       MeterType_STRAIN = True
     End If
   End Function
@@ -1874,7 +1874,7 @@ Module MVUtilities_2
   Public Function MeterType_DUAL() As Boolean
     'check for dual chanel meters
     MeterType_DUAL = False
-    If ((MeterTypeMask And &HFF And meType_DUAL_32) <> 0) Then
+    If ((MeterTypeMask And &HFF And MF.b_DUAL) <> 0) Then
       MeterType_DUAL = True
     End If
   End Function
@@ -1882,7 +1882,7 @@ Module MVUtilities_2
   Public Function MeterType_CURRENT() As Boolean
     'check for current meters
     MeterType_CURRENT = False
-    If ((MeterTypeMask And &HFF00 And meType_CURRENT_2048) <> 0) Then
+    If ((MeterTypeMask And &HFF00 And MF.b_CURRENT) <> 0) Then
       MeterType_CURRENT = True
     End If
   End Function
@@ -1890,7 +1890,7 @@ Module MVUtilities_2
   Public Function MeterType_VOLTAGE() As Boolean
     'check for voltage meters
     MeterType_VOLTAGE = False
-    If ((MeterTypeMask And &HFF00 And meType_VOLTAGE_4096) <> 0) Then
+    If ((MeterTypeMask And &HFF00 And MF.b_VOLTAGE) <> 0) Then
       MeterType_VOLTAGE = True
     End If
   End Function
@@ -1898,7 +1898,7 @@ Module MVUtilities_2
   Public Function MeterType_TOTAL() As Boolean
     'check for totalizer
     MeterType_TOTAL = False
-    If ((MeterTypeMask And &HFF00 And meType_TOTAL_256) <> 0) Then
+    If ((MeterTypeMask And &HFF00 And MF.b_TOTAL) <> 0) Then
       MeterType_TOTAL = True
     End If
   End Function
@@ -1906,7 +1906,7 @@ Module MVUtilities_2
   Public Function MeterType_BATCH() As Boolean
     'check for batch totalizer
     MeterType_BATCH = False
-    If ((MeterTypeMask And &HFF00 And meType_BATCH_512) <> 0) Then
+    If ((MeterTypeMask And &HFF00 And MF.b_BATCH) <> 0) Then
       MeterType_BATCH = True
     End If
   End Function
@@ -1914,7 +1914,7 @@ Module MVUtilities_2
   Public Function MeterType_DUAL_HVI() As Boolean
     'check for dual HVI
     MeterType_DUAL_HVI = False
-    If ((MeterTypeMask And &HFF00 And meType_HVI_8192) <> 0) Then
+    If ((MeterTypeMask And &HFF00 And MF.b_DUAL_HVI) <> 0) Then
       MeterType_DUAL_HVI = True
     End If
   End Function
@@ -1922,7 +1922,7 @@ Module MVUtilities_2
   Public Function MeterType_PV2() As Boolean
     'check for PV2
     MeterType_PV2 = False
-    If ((MeterTypeMask And &HFF00 And meType_PV2_1024) <> 0) Then
+    If ((MeterTypeMask And &HFF00 And MF.b_PV2) <> 0) Then
       MeterType_PV2 = True
     End If
   End Function
@@ -1930,7 +1930,7 @@ Module MVUtilities_2
   Public Function MeterType_FEET_INCH() As Boolean
     'check for FEET_INCH only
     MeterType_FEET_INCH = False
-    If ((MeterTypeMask And &HFF00 And meType_FT_IN_16384) <> 0) Then
+    If ((MeterTypeMask And &HFF00 And MF.b_FEET_INCH) <> 0) Then
       MeterType_FEET_INCH = True
     End If
   End Function

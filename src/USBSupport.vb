@@ -433,7 +433,7 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
         If (MVMonitor.SendStartBatch = False) And (MVMonitor.SendStopBatch = False) Then
             SerialSupport.start_req(3, "Tare Set") ' for now do it all
         End If
-        If MVStartupState.Items(0) IsNot LastItem Then
+        If MVStartupState.Items(0) <> LastItem Then
             ' add batch count request
             SerialSupport.start_req(3, "Batch Count")
         End If

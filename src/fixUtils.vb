@@ -670,6 +670,34 @@ Partial Module fixUtil
     End Function
 
     ''' <summary>
+    ''' Per-keystroke check of a "feet,inches,fractions" entry. Digits, up to two commas and a
+    ''' leading minus are taken while feet stay within 99, inches within 11 and fractions below
+    ''' 8 or 16, as convert_feet_to_decimal limits them. Returns the new text length.
+    ''' </summary>
+    Public Function chk_limits_feet(ByRef tstControl As Control, ByRef frameName As String, ByVal locChar As Byte) As Integer
+        Dim tstStr As String = tstControl.Text
+        Dim fData() As String
+        Dim denom As Integer = 16
+
+        If pick_dec_feet_format(get_dataframe_index(frameName)) = 1 Then denom = 8
+        If locChar = 8 Then
+            If tstStr.Length <> 0 Then tstControl.Text = tstStr.Remove(tstStr.Length - 1, 1)
+        ElseIf locChar = 45 Then
+            If tstStr = "" Then tstControl.Text = "-"
+        ElseIf locChar = 44 Or (locChar >= 48 And locChar <= 57) Then
+            tstStr = tstStr & Chr(locChar)
+            fData = tstStr.TrimStart("-"c).Split(",")
+            If fData.Length <= 3 _
+              AndAlso (fData(0) = "" OrElse CInt(fData(0)) <= 99) _
+              AndAlso (fData.Length < 2 OrElse fData(1) = "" OrElse CInt(fData(1)) <= 11) _
+              AndAlso (fData.Length < 3 OrElse fData(2) = "" OrElse CInt(fData(2)) < denom) Then
+                tstControl.Text = tstStr
+            End If
+        End If
+        Return tstControl.Text.Length
+    End Function
+
+    ''' <summary>
     ''' Final check of an entry when editing ends. It applies the default, the minimum, formatting
     ''' and the analog output rules, then stores the value in ActiveData. It returns the new text
     ''' length. No maximum is applied here, because chk_limits_2 enforces it per keystroke.

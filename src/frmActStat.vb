@@ -69,11 +69,11 @@ Public Class frmActStat
         txtActStatus.Text = locMess
         ' Puts the caret after the text so none of it shows as selected.
         txtActStatus.Select(Len(locMess), 0)
-        ErrorAction = MVUtilities.ERROR_ACTIONS.ERR_ACTION_NONE
+        ErrorAction = ERROR_ACTION.EA_NONE
         ' Blocks the caller while still pumping messages until a button sets ErrorAction. It is
         ' reset to NONE first so a value left from an earlier prompt cannot end the wait at once.
         ' Only Close Status is shown here, and it sets QUIT.
-        Do While ErrorAction = MVUtilities.ERROR_ACTIONS.ERR_ACTION_NONE
+        Do While ErrorAction = ERROR_ACTION.EA_NONE
             Application.DoEvents()
         Loop
     End Sub
@@ -305,12 +305,12 @@ Public Class frmActStat
     End Sub
 
     Private Sub butTryAgain_Click(sender As Object, e As EventArgs) Handles butTryAgain.Click
-        ErrorAction = MVUtilities.ERROR_ACTIONS.ERR_ACTION_STARTUP_RETRY
+        ErrorAction = ERROR_ACTION.EA_RETRY
         Me.Visible = False
     End Sub
 
     Private Sub butCloseStat_Click(sender As Object, e As EventArgs) Handles butCloseStat.Click
-        ErrorAction = MVUtilities.ERROR_ACTIONS.ERR_ACTION_STARTUP_QUIT
+        ErrorAction = ERROR_ACTION.EA_CLOSE
         Me.Visible = False
     End Sub
 

@@ -1,0 +1,26 @@
+Imports MeterView_Pro.My
+
+''' <summary>Start-up state: what the start window saves on closing, AppInit reads back.</summary>
+Public Class StartupStateTests
+
+    <Fact>
+    Public Sub Saved_meter_type_comes_back_at_the_next_start()
+        Dim StateFile As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "MAStartup.bin")
+        IO.File.Delete(StateFile)
+
+        MyProject.Forms.MVStartup.Show()
+        Assert.Equal(0, MyProject.Forms.MVStartup.cboMeterType.SelectedIndex)
+        Assert.Equal(CByte(247), MVUtilities.MVStartupState.MeterAddr)
+
+        MyProject.Forms.MVStartup.cboMeterType.SelectedIndex = 4
+        MyProject.Forms.MVStartup.Close()
+        Assert.True(IO.File.Exists(StateFile))
+
+        MVUtilities.MVStartupState = New MVUtilities.MVSTART_UP
+        MyProject.Forms.MVStartup.Show()
+        Assert.Equal(4, MyProject.Forms.MVStartup.cboMeterType.SelectedIndex)
+        Assert.Equal(CByte(247), MVUtilities.MVStartupState.MeterAddr)
+        MyProject.Forms.MVStartup.Close()
+    End Sub
+
+End Class
