@@ -44,7 +44,7 @@ Partial Public Class MVConfig
 
     Private Sub txtProgTare_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProgTare.Leave
         Dim x As Integer
-        x = fix_DP(txtProgTare, "ProgTareValue") : txtBypass.Select(x, 0)
+        x = fix_DP(txtProgTare, "ProgTareValue") : txtProgTare.Select(x, 0)
     End Sub
 
     Private Sub txtAZThreshold_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAZThreshold.KeyPress
@@ -55,7 +55,7 @@ Partial Public Class MVConfig
 
     Private Sub txtAZThreshold_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAZThreshold.Leave
         Dim x As Integer
-        x = fix_DP(txtAZThreshold, "AutoZeroThreshold") : txtBypass.Select(x, 0)
+        x = fix_DP(txtAZThreshold, "AutoZeroThreshold") : txtAZThreshold.Select(x, 0)
     End Sub
 
     Private Sub radAZOn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radAZOn.CheckedChanged

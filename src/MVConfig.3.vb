@@ -31,8 +31,8 @@ Partial Public Class MVConfig
                 FileOpen(2, MVStartup.OpenFileDialog1.FileName, OpenMode.Binary, , )
                 FileGet(2, DFLength)
                 DFIndex = get_dataframe_index("END_ARRAY")
-                ' The loop is inclusive, so it reads DFLength + 1 records.
-                For file_indx = 0 To DFLength
+                ' The save writes DFLength + 2 records: the map and scales, then the read only block.
+                For file_indx = 0 To DFLength + 1
                     FileGet(2, ActiveData(DFIndex))
                     reg = ActiveData(DFIndex).Register
                     For reg_indx = 0 To TotalRegisters
@@ -440,8 +440,8 @@ Partial Public Class MVConfig
             Next CurReg
 
             FileClose(2)
+            MVStartupState.LastFile = MVStartup.SaveFileDialog1.FileName
         End If
-        MVStartupState.LastFile = MVStartup.SaveFileDialog1.FileName
 
     End Sub
 

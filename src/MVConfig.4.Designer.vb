@@ -1129,7 +1129,7 @@ Partial Class MVConfig
         Me.dgvPrimaryScale.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.SystemColors.Highlight
         Me.dgvPrimaryScale.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
         Me.dgvPrimaryScale.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.dgvPrimaryScale.RowTemplate.Height = 16
+        Me.dgvPrimaryScale.RowTemplate.Height = 18
         Me.dgvPrimaryScale.RowTemplate.ReadOnly = True
         Me.dgvPrimaryScale.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgvPrimaryScale.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
@@ -1196,7 +1196,7 @@ Partial Class MVConfig
         Me.dgvPV2Scale.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.SystemColors.MenuHighlight
         Me.dgvPV2Scale.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
         Me.dgvPV2Scale.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.dgvPV2Scale.RowTemplate.Height = 16
+        Me.dgvPV2Scale.RowTemplate.Height = 18
         Me.dgvPV2Scale.RowTemplate.ReadOnly = True
         Me.dgvPV2Scale.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgvPV2Scale.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
@@ -1260,7 +1260,7 @@ Partial Class MVConfig
         Me.dgvPV2VScale.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.SystemColors.MenuHighlight
         Me.dgvPV2VScale.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
         Me.dgvPV2VScale.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.dgvPV2VScale.RowTemplate.Height = 16
+        Me.dgvPV2VScale.RowTemplate.Height = 18
         Me.dgvPV2VScale.RowTemplate.ReadOnly = True
         Me.dgvPV2VScale.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgvPV2VScale.ScrollBars = System.Windows.Forms.ScrollBars.Vertical

@@ -176,7 +176,7 @@ Partial Class MVConfig
         Me.dgvPriVScale.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.SystemColors.Highlight
         Me.dgvPriVScale.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
         Me.dgvPriVScale.RowTemplate.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.dgvPriVScale.RowTemplate.Height = 16
+        Me.dgvPriVScale.RowTemplate.Height = 18
         Me.dgvPriVScale.RowTemplate.ReadOnly = True
         Me.dgvPriVScale.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgvPriVScale.ScrollBars = System.Windows.Forms.ScrollBars.Vertical

@@ -447,7 +447,7 @@ Partial Public Class MVConfig
         tagIndex = CInt(CType(sender, RadioButton).Tag)
         ' The handler flips the state itself, writing 1 for on and 0 for off, so a checked button
         ' is unchecked by the next event.
-        If radRelayOnOff(tagIndex).Checked Then
+        If ActiveData(tmpIndex + tagIndex).ByteValue(0) <> 0 Then
             ActiveData(tmpIndex + tagIndex).ByteValue(0) = CByte(0)
             radRelayOnOff(tagIndex).Checked = False
         Else
@@ -463,7 +463,7 @@ Partial Public Class MVConfig
         ' output entries must be consecutive.
         tagIndex = CInt(CType(sender, RadioButton).Tag)
         ' The button and its byte toggle together, with 1 for on and 0 for off.
-        If radDOOnOff(tagIndex).Checked Then
+        If ActiveData(tmpIndex + tagIndex).ByteValue(0) <> 0 Then
             ActiveData(tmpIndex + tagIndex).ByteValue(0) = CByte(0)
             radDOOnOff(tagIndex).Checked = False
         Else

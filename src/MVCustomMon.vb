@@ -573,7 +573,7 @@ Public Class MVCustomMon
     ''' panel closed. Cancelling the dialog changes nothing. Only txtDisp_1 is recoloured here; its
     ''' FT, IN and Frac boxes take the colour when init_cust_mon runs.
     ''' </summary>
-    Private Sub txtColor_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtColor_1.Click, txtColor_4.TextChanged
+    Private Sub txtColor_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtColor_1.Click
         Dim success As Boolean
 
         ColorDialog.AllowFullOpen = False

@@ -88,13 +88,13 @@ Partial Public Class MVMonitor
                         locLogFileName = locLogFileName & ",,"
                     End If
 
-                    If (MVCustomMon.cboMonItem_1.Text <> "None") Then
+                    If (MVCustomMon.cboMonItem_2.Text <> "None") Then
                         locLogFileName = locLogFileName & txtDisp_2.Text & "," & MVCustomMon.txtMonUnits_2.Text & ","
                     Else
                         locLogFileName = locLogFileName & ",,"
                     End If
 
-                    If (MVCustomMon.cboMonItem_1.Text <> "None") Then
+                    If (MVCustomMon.cboMonItem_3.Text <> "None") Then
                         locLogFileName = locLogFileName & txtDisp_3.Text & "," & MVCustomMon.txtMonUnits_3.Text & ","
                     Else
                         locLogFileName = locLogFileName & ",,"
@@ -230,10 +230,11 @@ Partial Public Class MVMonitor
         TotalDPStr = New String() {"#########0", "########0.0", "#######0.00", "######0.000", "#####0.0000", "####0.00000"}
 
 
-        locFont = New Font(MVStartup.SSFont.Families(0), 20, FontStyle.Bold)
+        ' By the family's name: a font made from the memory font's family has no metrics under Mono.
+        locFont = New Font(MVStartup.SSFont.Families(0).Name, 20, FontStyle.Bold)
         txtBatchCount.Font = locFont
 
-        locFont = New Font(MVStartup.SSFont.Families(0), 36, FontStyle.Bold)
+        locFont = New Font(MVStartup.SSFont.Families(0).Name, 36, FontStyle.Bold)
         txtDisp_1.Font = locFont
         txtDisp_1FT.Font = locFont
         txtDisp_1IN.Font = locFont

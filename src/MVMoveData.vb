@@ -305,7 +305,7 @@ Module MVMoveData
                         End If
 
                         If ScaleType = MA_SCALE Then
-                            MVConfig.dgvPrimaryScale.Rows(NumPoints).HeaderCell.Value = xlsrng.Value
+                            MVConfig.dgvPrimaryScale.Rows(NumPoints).HeaderCell.Value = CStr(xlsrng.Value)
 
                             xlsrng = xlsSheet.Cells(RowCount1, 2)
                             MVConfig.dgvPrimaryScale.Rows(NumPoints).Cells(0).Value = xlsrng.Value
@@ -331,7 +331,7 @@ Module MVMoveData
 
                         Else
 
-                            MVConfig.dgvPriVScale.Rows(NumPoints).HeaderCell.Value = xlsrng.Value
+                            MVConfig.dgvPriVScale.Rows(NumPoints).HeaderCell.Value = CStr(xlsrng.Value)
 
                             xlsrng = xlsSheet.Cells(RowCount1, 2)
                             MVConfig.dgvPriVScale.Rows(NumPoints).Cells(0).Value = CStr(xlsrng.Value)
@@ -482,7 +482,7 @@ Module MVMoveData
                                 End If
 
                                 If ScaleTypeCHB = MA_SCALE Then
-                                    MVConfig.dgvPV2Scale.Rows(NumPoints).HeaderCell.Value = xlsrng.Value
+                                    MVConfig.dgvPV2Scale.Rows(NumPoints).HeaderCell.Value = CStr(xlsrng.Value)
 
                                     xlsrng = xlsSheet.Cells(RowCount, 2)
                                     MVConfig.dgvPV2Scale.Rows(NumPoints).Cells(0).Value = xlsrng.Value
@@ -498,7 +498,7 @@ Module MVMoveData
                                     ActiveData(StartRegOffsetCHB + NumPoints).ByteValue = BitConverter.GetBytes(CSng(xlsrng.Value))
                                 Else
 
-                                    MVConfig.dgvPV2VScale.Rows(NumPoints).HeaderCell.Value = xlsrng.Value
+                                    MVConfig.dgvPV2VScale.Rows(NumPoints).HeaderCell.Value = CStr(xlsrng.Value)
 
                                     xlsrng = xlsSheet.Cells(RowCount, 2)
                                     MVConfig.dgvPV2VScale.Rows(NumPoints).Cells(0).Value = xlsrng.Value

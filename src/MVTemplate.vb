@@ -116,7 +116,7 @@ Partial Module MVUtilities
         add_tpl(i, "CalScaleMode", 12, tU, pN, RW, dc, "1285", 0, 65535, 0, "", "Calibration Mode", "", PG.PULSE, sD, False)
         add_tpl(i, "BipolarMode", 13, tU, pN, RW, dc, "0", 0, 65535, 0, "", "Bipolar", "", PG.STRAIN, sD, False)
         add_tpl(i, "Units", 14, tU, pN, RW, cf.cboUnits, "0", 0, 65535, 0, "Select the weight units", "Units", "", PG.STRAIN, sA, False)
-        add_tpl(i, "Rounding", 15, tU, pN, RW, cf.cboRounding, "0", 0, 65535, 0, "Select the display rounding", "Rounding", "", PG.noTEMP, sT, False)
+        add_tpl(i, "Rounding", 15, tU, pN, RW, cf.cboRounding, "0", 0, 65535, 0, "Select the display rounding", "Rounding", "", PG.AllModels, sT, False)
         add_tpl(i, "QuadMode", 16, tU, pN, RW, cf.cboQuadMode, "0", 0, 65535, 0, "Select the counting mode", "Counting Mode", "", PG.PULSE, sT, False)
         add_tpl(i, "FtIn_8_16", 17, tU, pN, RW, cf.cboSelect_8_16, "1", 0, 65535, 0, "Select 1/8 or 1/16 inch resolution", "Inch Fraction", "", PG.FeetInch, sT, False)
         add_tpl(i, "Math", 18, tU, pN, RW, cf.cboMath, "0", 0, 65535, 0, "Select the math function for Channel C", "Math Function", "", PG.DUAL, sT, False)
@@ -139,7 +139,7 @@ Partial Module MVUtilities
         ' Input settings
         add_tpl(i, "FilterValue", 32, tU, pN, RW, cf.txtFilterValue, "4", 0, 199, 0, "Enter the filter value (0 = off)", "Filter", "", PG.AllModels, sD, False)
         add_tpl(i, "CHB FilterValue", 33, tU, pN, RW, cf.txtCHBFilterValue, "4", 0, 199, 0, "Enter the Channel B filter value (0 = off)", "Filter", "", PG.DUAL, sD, False)
-        add_tpl(i, "BypassValue", 34, tU, pN, RW, cf.txtBypass, "2", 0, 999, 1, "Enter the filter bypass value", "Filter Bypass", " %", PG.noTEMP, sT, False)
+        add_tpl(i, "BypassValue", 34, tU, pN, RW, cf.txtBypass, "2", 0, 999, 1, "Enter the filter bypass value", "Filter Bypass", " %", PG.AllModels, sT, False)
         add_tpl(i, "CHB BypassValue", 35, tU, pN, RW, cf.txtCHBBypass, "2", 0, 999, 1, "Enter the Channel B filter bypass value", "Filter Bypass", " %", PG.DUAL, sT, False)
         add_tpl(i, "LowGate", 36, tU, pN, RW, cf.txtLowGate, "10", 0, 9999, 1, "Enter the low gate time", "Low Gate", " sec", PG.PULSE, sT, False)
         add_tpl(i, "HighGate", 37, tU, pN, RW, cf.txtHighGate, "30", 0, 9999, 1, "Enter the high gate time", "High Gate", " sec", PG.PULSE, sT, False)

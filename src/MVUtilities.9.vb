@@ -631,7 +631,6 @@ Partial Module MVUtilities
             panRelayStatus(rel_idx).Height = rela_cntrl_size
             panRelayStatus(rel_idx).Width = 15
             panRelayStatus(rel_idx).BorderStyle = BorderStyle.FixedSingle
-            panRelayStatus(rel_idx).Visible = True
             panRelayStatus(rel_idx).BackColor = Color.MediumSeaGreen
             panRelayStatus(rel_idx).Location = New Point(15 + 26 * rel_idx, 6)
             MVMonitor.panDisplayRelays.Controls.Add(panRelayStatus(rel_idx))

@@ -1666,14 +1666,13 @@ Module MVUtilities_2
 
     Try
       FileOpen(1, FileDirectory, OpenMode.Binary)
-      ' The first Integer is the record count written by SaveDefaults. The loop reads startndx + 1
-      ' records.
+      ' The first Integer is the header written by SaveDefaults, which writes startndx + 2 records.
       FileGet(1, startndx)
       sReqString = "END_ARRAY"            'get address of Init starring register
       GetDataIndex = get_dataframe_index(sReqString)
       ' Each record is read into the END_ARRAY slot and then copied out. That slot therefore ends
       ' up holding the last record read.
-      For i = 0 To startndx
+      For i = 0 To startndx + 1
         FileGet(1, ActiveData(GetDataIndex))
         ActiveRegister = ActiveData(GetDataIndex).Register
         For j = 0 To TotalRegisters

@@ -784,6 +784,12 @@ Public Class SerialSupport
                     ActiveData(LocalI).ByteValue(2 * LocalK + 1) = DataIn(3 + 2 * (LocalOffset + LocalK))
                 Next
                 set_str_value(LocalI)
+                ' The meter's options and software revision steer the screens as the default file's do.
+                If ActiveTemplate(LocalI).Name = "MeterOption" Then
+                    MeterOption = ActiveData(LocalI).ByteValue(0)
+                ElseIf ActiveTemplate(LocalI).Name = "IntFmwrRev_1" Then
+                    IntSfwrRev = BitConverter.ToInt16(ActiveData(LocalI).ByteValue, 0)
+                End If
                 If ActiveTemplate(LocalI).SecProcess <> PROC_TYPE.PT_NONE Then
                     second_process(XR_FLAG.REC_FLAG, CUShort(LocalI))
                 End If

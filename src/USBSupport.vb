@@ -165,7 +165,7 @@ Module USBSupport
         ' A new write happens only while retries remain, the delay has run out and a drive was
         ' found. Every other tick falls through to the read side below.
         If SerialSupport.MVPXmitRetryCount > 0 And SerialSupport.MVPXmitDelay = 0 And
-            ((SerialSupport.SendStatus <> SerialSupport.SEND_STATUS.SS_WF_RESPONSE) Or (SerialSupport.SendStatus <> SerialSupport.SEND_STATUS.SS_WF_ACK)) And CommDriveLetter.Length > 0 Then
+            ((SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_WF_RESPONSE) Or (SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_WF_ACK)) And CommDriveLetter.Length > 0 Then
             Try
                 write_com_log_string(USBOutIndex.ToString, "End Xmit OutCount")
                 write_com_log_string(USBInCount.ToString, "End Xmit InCount")
@@ -287,6 +287,7 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
                             LocalRegRecCount = USB_rec_data(LocalI)
                             If LocalRegRecCount = 0 Then
                                 SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR
+                                SerialSupport.CommError = SerialSupport.CommError Or 8
                                 Exit For
                             Else
                                 USBRecIndex += LocalRegRecCount

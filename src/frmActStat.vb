@@ -418,10 +418,11 @@ Public Class frmActStat
 
     Private Sub butWFCancel_Click(sender As Object, e As EventArgs) Handles butWFCancel.Click
         If OKFlag.Contains("create a new") Then
+            ' In the log prompt this button carries the append label.
+            MVMonitor.LogAppend = True
             Me.Visible = False
         Else 'cancel write or update
-            ' Flag 2 cancels the write or update. In the log prompt this button carries the append
-            ' label and only hides the form, leaving MVMonitor.LogAppend as the caller set it.
+            ' Flag 2 cancels the write or update.
             USBSupport.USBWriteFilesFlag = 2
         End If
     End Sub

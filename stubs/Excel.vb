@@ -2,8 +2,8 @@
 ' program that is not to be had here. It has only the types and members that the program calls.
 ' Cells are kept in memory. Workbooks are saved and opened as .xlsx files through the ClosedXML
 ' package. A number written to a cell stays a number in the workbook and reads back as a Double,
-' text reads back as a String, and an empty cell reads back as Nothing, as Excel's Range.Value
-' does.
+' as does text written to a cell that reads as a number; other text reads back as a String, and
+' an empty cell reads back as Nothing, as Excel's Range.Value does.
 
 Imports System.Collections.Generic
 Imports ClosedXML.Excel
@@ -311,7 +311,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return New Range(sheet, firstRow + RowIndex - 1, firstCol + ColumnIndex - 1, firstRow + RowIndex - 1, firstCol + ColumnIndex - 1)
             End Get
             Set(value As Object)
-                sheet.SetCell(firstRow + RowIndex - 1, firstCol + ColumnIndex - 1, value)
+                sheet.SetCell(firstRow + RowIndex - 1, firstCol + ColumnIndex - 1, Entered(value))
             End Set
         End Property
 
@@ -326,7 +326,7 @@ Namespace Microsoft.Office.Interop.Excel
             Set(value As Object)
                 For row As Integer = firstRow To lastRow
                     For col As Integer = firstCol To lastCol
-                        sheet.SetCell(row, col, value)
+                        sheet.SetCell(row, col, Entered(value))
                     Next
                 Next
             End Set
@@ -342,6 +342,15 @@ Namespace Microsoft.Office.Interop.Excel
                 sheet.AddMerge(firstRow, firstCol, lastRow, lastCol)
             End If
         End Sub
+
+        ''' <summary>Text that reads as a number is kept as that number, as when typed into a cell.</summary>
+        Private Shared Function Entered(value As Object) As Object
+            Dim number As Double
+            If TypeOf value Is String AndAlso Double.TryParse(CStr(value), number) Then
+                Return number
+            End If
+            Return value
+        End Function
 
     End Class
 

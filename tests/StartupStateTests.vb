@@ -7,7 +7,9 @@ Public Class StartupStateTests
     Public Sub Saved_meter_type_comes_back_at_the_next_start()
         Dim StateFile As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "MAStartup.bin")
         IO.File.Delete(StateFile)
+        MVUtilities.MVStartupState = New MVUtilities.MVSTART_UP
 
+        MyProject.Forms.SerialSupport.MeterPort.Close()
         MyProject.Forms.MVStartup.Show()
         Assert.Equal(0, MyProject.Forms.MVStartup.cboMeterType.SelectedIndex)
         Assert.Equal(CByte(247), MVUtilities.MVStartupState.MeterAddr)
@@ -17,10 +19,12 @@ Public Class StartupStateTests
         Assert.True(IO.File.Exists(StateFile))
 
         MVUtilities.MVStartupState = New MVUtilities.MVSTART_UP
+        MyProject.Forms.SerialSupport.MeterPort.Close()
         MyProject.Forms.MVStartup.Show()
         Assert.Equal(4, MyProject.Forms.MVStartup.cboMeterType.SelectedIndex)
         Assert.Equal(CByte(247), MVUtilities.MVStartupState.MeterAddr)
         MyProject.Forms.MVStartup.Close()
+        MyProject.Forms.MVStartup.Dispose()
     End Sub
 
 End Class
