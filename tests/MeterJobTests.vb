@@ -36,23 +36,10 @@ Public Class MeterJobTests
         MyProject.Forms.MVStartup.Dispose()
     End Sub
 
-    Private Shared Sub raise(ByVal target As Control, ByVal handler As String)
-        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
-    End Sub
-
     Private Shared Sub choose(ByVal box As ComboBox, ByVal item As String)
         box.SelectedItem = item
         raise(box, "OnSelectionChangeCommitted")
     End Sub
-
-    Private Shared Function pump_until(ByVal done As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        Dim until As DateTime = DateTime.Now.AddSeconds(seconds)
-        Do Until done() OrElse DateTime.Now > until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Return done()
-    End Function
 
     ''' <summary>A copy of a default file whose record for one register is replaced.</summary>
     Private Function dft_with(ByVal dft As String, ByVal register As Integer, ByVal value() As Byte) As String

@@ -77,3 +77,21 @@ Public Class MeterLink
     End Sub
 
 End Class
+
+''' <summary>What the job tests share: waiting as a user waits, and raising a control's event.</summary>
+Public Module TestSupport
+
+    Public Function pump_until(ByVal done As Func(Of Boolean), ByVal seconds As Double) As Boolean
+        Dim until As DateTime = DateTime.Now.AddSeconds(seconds)
+        Do Until done() OrElse DateTime.Now > until
+            System.Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return done()
+    End Function
+
+    Public Sub raise(ByVal target As Control, ByVal handler As String)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
+End Module

@@ -50,19 +50,6 @@ Public Class MonitorTests
         Next
     End Sub
 
-    Private Shared Sub raise(ByVal target As Control, ByVal handler As String)
-        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function pump_until(ByVal done As Func(Of Boolean), ByVal seconds As Double) As Boolean
-        Dim until As DateTime = DateTime.Now.AddSeconds(seconds)
-        Do Until done() OrElse DateTime.Now > until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Return done()
-    End Function
-
     Private Function temp_file(ByVal extension As String) As String
         Dim name As String = IO.Path.Combine(IO.Path.GetTempPath(), "mon-" & Guid.NewGuid().ToString("N") & extension)
         Temp.Add(name)

@@ -6,15 +6,6 @@ Imports MeterView_Pro.My
 ''' </summary>
 Public Class UsbTests
 
-    Private Shared Function pump_until(ByVal done As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        Dim until As DateTime = DateTime.Now.AddSeconds(seconds)
-        Do Until done() OrElse DateTime.Now > until
-            System.Windows.Forms.Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Return done()
-    End Function
-
     Private Shared Sub run(ByVal file As String, ByVal args As String)
         Dim p As Process = Process.Start(New ProcessStartInfo(file, args) With {.UseShellExecute = False})
         p.WaitForExit()
