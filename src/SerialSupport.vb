@@ -293,10 +293,7 @@ Public Class SerialSupport
     End Function
 
     Public Function check_meter_connection() As Boolean
-        AnyMeterType = True
-        start_req(1, "IntMeterType")
-        check_meter_connection = wait_idle()
-        AnyMeterType = False
+        Return get_comm_available() = "Ok"
     End Function
 
     Private Function wait_idle() As Boolean
