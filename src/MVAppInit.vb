@@ -34,6 +34,10 @@ Partial Module MVUtilities
         If MVStartupState.Units Is Nothing OrElse MVStartupState.Units.Length < 3 Then MVStartupState.Units = New String() {"", "", ""}
         If MVStartupState.ItemColor Is Nothing OrElse MVStartupState.ItemColor.Length < 4 Then ReDim MVStartupState.ItemColor(3)
         CurrentMeterAddr = MVStartupState.MeterAddr
+        If MVStartupState.LastIconName <> IconFileName Then
+            write_desktop_icon()
+            MVStartupState.LastIconName = IconFileName
+        End If
 
         For i = 0 To 3
             If MVStartupState.ItemColor(i) = 0 Then MVStartupState.ItemColor(i) = Color.Red.ToArgb()
@@ -61,7 +65,7 @@ Partial Module MVUtilities
     Public Sub init_constants()
         ErrorAction = ERROR_ACTION.EA_NONE
         GPDelay = 0
-        SendCountUpDnTO = -1
+        SendCountUpDnTO = 0
         SendTotUpDownCount = 0
         WFSendCount = False
         check_mon_PW = False

@@ -24,6 +24,14 @@ Partial Public Class MVConfig
         Dim PagePrintFont As New Font("Times New Roman", 12)
         Dim myPageSettings As PageSettings = PrintMVConfig.DefaultPageSettings
 
+        ' libgdiplus converts only the clip from page units to points on a printer page, not the
+        ' text (mono/libgdiplus#554): points, scaled to 1/100 inch, give both the same units. The
+        ' same Graphics serves every page, so the transform is set, not multiplied.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        End If
+
         ' Calculate the extent of the margins
         Dim paperarea_ht As Integer = myPageSettings.PaperSize.Height - myPageSettings.Margins.Top - myPageSettings.Margins.Bottom
         Dim paperarea_wd As Integer = myPageSettings.PaperSize.Width - myPageSettings.Margins.Left - myPageSettings.Margins.Right

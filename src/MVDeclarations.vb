@@ -28,7 +28,7 @@ Partial Module MVUtilities
 
     Public ErrorAction As Integer
     Public IntSfwrRev, StartDataIndex, SendDataPWFlag, WhichMonPW, SendTotUpDownCount As Integer
-    Public SendCountUpDnTO As Integer = -1
+    Public SendCountUpDnTO As Integer
     Public GPDelay, PassWordTO, MonStatusTO, FuncRHTIndex, Last8th16th, LastItem As Integer
     Public XmitDelay, CharTO, ScreenWidth, ScreenHeight, ROnlyRegisters As Integer
     Public DigIOCount, MeterOption, LastCH1AoutSrc, LastCH2AoutSrc, LastCH3AoutSrc As Byte

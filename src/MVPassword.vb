@@ -416,7 +416,11 @@ Public Class MVPassword
                 Case 4
                     target_str = "Tare Set"
                 Case 5
-                    target_str = "CHB Tare Set"
+                    If MeterType_STRAIN() Then
+                        target_str = "Zero Set"
+                    Else
+                        target_str = "CHB Tare Set"
+                    End If
                 Case 6
                     target_str = "Tare Reset"
                 Case 7

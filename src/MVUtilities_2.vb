@@ -2542,6 +2542,7 @@ Module MVUtilities_2
         ' the next send.
         MeterConnected = False
         ComPortReady = False
+        SendTotUpDownCount = 0
         check_count_PW = "Comm error"             'show param entry error
       End If
     End If    'serial communication is not busy

@@ -228,6 +228,7 @@ Public Class SerialSupport
         If USBConnect Then
             USBConnect = False
             MVStartup.ToolStripMenuItem1.Text = "Connection"
+            MVStartup.txtStatus.Text = ""
             MVConfig.ToolStripMenuItem1.Text = "Connection"
             MVMonitor.ToolStripMenuItem1.Text = "Connection"
             MVConfig.ChangeMeterTypeToolStripMenuItem.Enabled = True
@@ -330,9 +331,7 @@ Public Class SerialSupport
         Dim LocalIndex As Integer = get_dataframe_index(locName)
 
         CommError = 0
-        If (SendStatus <> SEND_STATUS.SS_WF_RESPONSE) And (SendStatus <> SEND_STATUS.SS_WF_ACK) Then
-            MVPXmitRetryCount = 0
-        End If
+        MVPXmitRetryCount = 0
         ' An unknown name, such as "None" in a monitor list, asks for nothing.
         If LocalIndex < 0 Then
             TotalARReqCount = 0
@@ -438,7 +437,8 @@ Public Class SerialSupport
 
     ''' <summary>
     ''' The registers of the skip rules start a block. The single values among them also end it,
-    ''' and relays 5 to 8 (337 to 371) share a block with nothing else.
+    ''' and the manual block (54 to ManualState, 70) and relays 5 to 8 (337 to 371) share a block
+    ''' with nothing else.
     ''' </summary>
     Private Function block_continues(ByVal locIndex As Integer, ByVal locWrite As Boolean) As Boolean
         Dim LocalReg As Integer = ActiveTemplate(locIndex).Register
@@ -452,6 +452,10 @@ Public Class SerialSupport
         Select Case BlockStartReg
             Case 146, 149, 150, 152, 155, 166, 201, 205, 6146, 6149, 6150, 6172
                 Return False
+            Case 54
+                If LocalReg > 70 Then
+                    Return False
+                End If
             Case 337 To 371
                 If LocalReg > 371 Then
                     Return False
@@ -619,14 +623,14 @@ Public Class SerialSupport
             Gen10ms_TO -= 1
         End If
 
-        ' The drive scan is slow, so it runs about once a second and never inside a serial request.
-        USBScanCount += 1
-        If USBScanCount >= USB_SCAN_TICKS Then
-            USBScanCount = 0
+        ' The drive scan is slow, so it runs on the first tick, then about once a second, and
+        ' never inside a serial request.
+        If USBScanCount = 0 Then
             If USBConnect Or (SendStatus = SEND_STATUS.SS_IDLE) Then
                 is_USB_connected()
             End If
         End If
+        USBScanCount = (USBScanCount + 1) Mod USB_SCAN_TICKS
 
         If USBConnect Then
             USB_send_rec()

@@ -1,5 +1,6 @@
 ' Stand-in for the Windows Script Host object model (IWshRuntimeLibrary), not to be had here.
-' A shortcut is saved as a small text file naming its target and icon.
+' A shortcut is saved as a small text file naming its target and icon, where asked; a missing
+' folder is made, as the desktop shell has the desktop folder.
 Namespace IWshRuntimeLibrary
 
     Public Interface IWshShortcut
@@ -17,7 +18,9 @@ Namespace IWshRuntimeLibrary
             FullName = path
         End Sub
         Public Sub Save() Implements IWshShortcut.Save
-            IO.File.WriteAllLines(FullName, {"Target=" & TargetPath, "Icon=" & IconLocation})
+            Dim target As String = FullName.Replace("\"c, IO.Path.DirectorySeparatorChar)
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+            IO.File.WriteAllLines(target, {"Target=" & TargetPath, "Icon=" & IconLocation})
         End Sub
     End Class
 

@@ -312,12 +312,34 @@ Public Class ConfigureTests
         Assert.Contains("PD7000", MVMoveData.PrintStr)
         Assert.Contains("Filter Bypass:" & vbTab & "0.2 %", MVMoveData.PrintStr)
 
-        ' The PDF printer writes the page to ~/PDF.
+        ' The PDF printer writes the pages to ~/PDF: every line of the text is on them, whole.
         Dim until As DateTime = DateTime.Now.AddSeconds(60)
         Do Until count() > before OrElse DateTime.Now > until
             Threading.Thread.Sleep(200)
         Loop
         Assert.True(count() > before)
+        Dim pdf As String = Directory.GetFiles(folder, "*.pdf").OrderBy(Function(f) System.IO.File.GetLastWriteTime(f)).Last()
+        Threading.Thread.Sleep(1000)
+        Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim words As Func(Of String, String) = Function(s) String.Join(" ", s.Split({" "c, vbTab(0), vbCr(0), vbLf(0), vbFormFeed(0)}, StringSplitOptions.RemoveEmptyEntries))
+        Dim printed As String = words(p.StandardOutput.ReadToEnd().Normalize(Text.NormalizationForm.FormKC))
+        p.WaitForExit()
+        For Each line As String In MVMoveData.PrintStr.Split({vbCr(0), vbLf(0)}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.Contains(words(line), printed)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Count_request_without_a_meter_gives_one_message_and_is_dropped()
+        Dim cf As MVConfig = configure(4)
+        Dim status As MVStatus = MyProject.Forms.MVStatus
+        cf.radTotalCountDown.PerformClick()
+        enter(cf.txtTCountDownStart, "250")
+        Assert.True(pump_until(Function() status.Visible AndAlso status.txtStatus.Text.Contains("Error - meter is not connected"), 5))
+        status.butClose.PerformClick()
+        pump_until(Function() status.Visible, 2)
+        Assert.False(status.Visible)
+        Assert.Equal(0, MVUtilities.SendTotUpDownCount)
     End Sub
 
     <Fact>

@@ -9,6 +9,7 @@ Public Class MeterJobTests
 
     ' PD6300 (type index 4): a pulse meter with totals.
     Const PD6300 As String = "Meter Data\Meter6__Default_file__.dft"
+    Const PD6000 As String = "Meter Data\Meter0__Default_file__.dft"
     Shared ReadOnly StateFile As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "MAStartup.bin")
 
     ' A job that goes wrong waits in a retry prompt: after a minute every prompt is given up.
@@ -188,26 +189,68 @@ Public Class MeterJobTests
     End Sub
 
     <Fact>
+    Public Sub Send_Meter_Data_to_a_batch_meter_lands_while_no_batch_runs()
+        ' PD6310 (type index 5) as shipped.
+        Using meter = MeterLink.Start("Meter Data\Meter7__Default_file__.dft")
+            start_program(meter, 247)
+            configure(5)
+            Dim config As MVConfig = MyProject.Forms.MVConfig
+            config.cboDisplayIntensity.SelectedIndex = 2
+            raise(config.butSendMeterData, "OnClick")
+            Assert.Equal("Send Complete", config.txtConfigStatus.Text)
+            Assert.Equal(3, meter.Registers()(23))
+
+            ActiveData(get_dataframe_index("Batch Start")).ByteValue(0) = 1
+            Assert.Equal("Ok", MyProject.Forms.MVStartup.send_command(1, "Batch Start"))
+            config.cboDisplayIntensity.SelectedIndex = 4
+            raise(config.butSendMeterData, "OnClick")
+            Assert.Equal("Error: Batch is running", config.txtConfigStatus.Text)
+            Assert.Equal(3, meter.Registers()(23))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Send_Meter_Data_to_a_meter_with_a_password_unlocks_it_for_the_send()
-        ' The meter reports password 1 as set.
-        Using meter = MeterLink.Start(dft_with(PD6300, 121, {1, 0, 0, 0}))
+        Using meter = MeterLink.Start(PD6300, 247, "--password 1234")
             start_program(meter, 247)
             configure(4)
             Dim config As MVConfig = MyProject.Forms.MVConfig
             config.cboDisplayIntensity.SelectedIndex = 2
             raise(config.butSendMeterData, "OnClick")
-            Assert.Equal(8, meter.Registers()(23))
             Dim password As MVPassword = MyProject.Forms.MVPassword
             Assert.True(password.Visible)
+            Assert.True(password.txtPassword_1.Enabled And password.txtPassword_2.Enabled And password.txtPassword_3.Enabled)
+
+            password.txtPassword_1.Text = "4321"
+            raise(password.butUnlock, "OnClick")
+            Assert.Equal("Password has FAILED to unlock", config.txtConfigStatus.Text)
+            Assert.Equal(8, meter.Registers()(23))
 
             password.txtPassword_1.Text = "1234"
+            password.txtPassword_2.Text = "1234"
+            password.txtPassword_3.Text = "1234"
             raise(password.butUnlock, "OnClick")
             Assert.False(password.Visible)
             Assert.Equal("Password restored", config.txtConfigStatus.Text)
             Assert.Equal(3, meter.Registers()(23))
-            Dim typed() As Byte = BitConverter.GetBytes(1234.0F)
-            Assert.Equal(BitConverter.ToUInt16(typed, 0), meter.Registers()(121))
-            Assert.Equal(BitConverter.ToUInt16(typed, 2), meter.Registers()(122))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Cutoff_is_read_and_sent_in_auto_mode_the_manual_outputs_only_in_manual_mode()
+        Using meter = MeterLink.Start(dft_with(PD6000, 71, BitConverter.GetBytes(3.0F)))
+            start_program(meter, 247)
+            configure(0)
+            Dim config As MVConfig = MyProject.Forms.MVConfig
+            Assert.Equal(3.0F, CSng(config.txtCutoff.Text))
+            config.txtCutoff.Text = "2"
+            raise(config.txtCutoff, "OnLeave")
+            ActiveData(get_dataframe_index("Array M2")).ByteValue(0) = 1
+            raise(config.butSendMeterData, "OnClick")
+            Assert.Equal("Send Complete", config.txtConfigStatus.Text)
+            Dim regs As Dictionary(Of Integer, Integer) = meter.Registers()
+            Assert.Equal(2.0F, BitConverter.ToSingle(BitConverter.GetBytes(regs(71) Or (regs(72) << 16)), 0))
+            Assert.Equal(0, regs(55))
         End Using
     End Sub
 
@@ -234,13 +277,14 @@ Public Class MeterJobTests
             start_program(meter, 247)
             configure(4)
             Dim config As MVConfig = MyProject.Forms.MVConfig
+            ' The first click goes at the next tick of tmrGPDelay.
             raise(config.radTotalCountDown, "OnClick")
+            Assert.True(pump_until(Function() meter.Registers()(146) = 1, 20))
             config.txtTCountDownStart.Text = "250"
             raise(config.txtTCountDownStart, "OnLeave")
-            ' tmrGPDelay sends both once the edit has settled.
+            ' tmrGPDelay sends the start once the edit has settled.
             Assert.True(pump_until(Function() meter.Registers().ContainsKey(2026), 20))
             Assert.Equal(1, meter.Registers()(2026))
-            Assert.Equal(1, meter.Registers()(146))
             Dim start() As Byte = BitConverter.GetBytes(CUShort(meter.Registers()(150))).Concat(BitConverter.GetBytes(CUShort(meter.Registers()(151)))).ToArray()
             Assert.Equal(250.0F, BitConverter.ToSingle(start, 0))
         End Using

@@ -16,7 +16,7 @@ Public Class MeterLink
         Me.Socat = socat
     End Sub
 
-    Public Shared Function Start(ByVal dftPath As String, Optional ByVal address As Integer = 247) As MeterLink
+    Public Shared Function Start(ByVal dftPath As String, Optional ByVal address As Integer = 247, Optional ByVal options As String = "") As MeterLink
         Dim baseDir As String = AppDomain.CurrentDomain.BaseDirectory
         Dim root As String = baseDir
         Do Until IO.Directory.Exists(IO.Path.Combine(root, "stubs", "MeterSim"))
@@ -37,7 +37,7 @@ Public Class MeterLink
             port = "/dev/ttyUSB" & rnd.Next(100, 1000)
         Loop While IO.File.Exists(port)
 
-        Dim info As New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0} ""EXEC:mono {1} {2} --addr {3} --dump {4}""", port, exe, dft, address, dump))
+        Dim info As New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0} ""EXEC:mono {1} {2} --addr {3} --dump {4}{5}""", port, exe, dft, address, dump, If(options = "", "", " " & options)))
         info.UseShellExecute = False
         info.RedirectStandardError = True
         Dim p As Process = Process.Start(info)

@@ -16,6 +16,8 @@ Public Class MonitorTests
     Shared ReadOnly StartPath As String = System.Windows.Forms.Application.StartupPath
 
     Private Meter As MeterLink
+    ' The stand-in's options, as a test sets them before start_monitor.
+    Private MeterOptions As String = ""
     Private ReadOnly Temp As New List(Of String)
 
     ' A job that goes wrong waits in a retry prompt: after a minute every prompt is given up.
@@ -92,7 +94,7 @@ Public Class MonitorTests
             FilePut(n, record, LOF(n) + 1)
         Next
         FileClose(n)
-        Meter = MeterLink.Start(copy)
+        Meter = MeterLink.Start(copy, 247, MeterOptions)
 
         MyProject.Forms.MVStartup.ToolStripMenuItem1.PerformClick()
         Dim screen As SerialSupport = MyProject.Forms.SerialSupport
@@ -273,24 +275,45 @@ Public Class MonitorTests
         custom.butOK.PerformClick()
     End Sub
 
+    ''' <summary>Types the password into the fields the password form shows and presses Unlock.</summary>
+    Private Shared Sub unlock(ByVal typed As String)
+        Dim form As MVPassword = MyProject.Forms.MVPassword
+        For Each box As TextBox In {form.txtPassword_1, form.txtPassword_2, form.txtPassword_3, form.txtPassword_Tot, form.txtPassword_GTot}
+            If box.Visible And box.Enabled Then box.Text = typed
+        Next
+        form.butUnlock.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub Tare_set_and_reset_go_through_MVPassword_when_the_meter_has_one()
-        ' The program takes a nonzero low byte for a password in use: 99999 as a Single has one.
-        start_monitor(PD6000, 0, "PassWord3", float(99999))
+        MeterOptions = "--password 1234"
+        start_monitor(PD6000, 0)
         Mon.chkSetTareEnb.Checked = True
         Mon.butSetTare.PerformClick()
         Assert.True(pump_until(Function() MyProject.Forms.MVPassword.Visible, 10))
+        unlock("4321")
+        Assert.Equal("Password has FAILED to unlock", MyProject.Forms.MVConfig.txtConfigStatus.Text)
         Assert.Equal(0, meter_value("Tare Set"))
-        MyProject.Forms.MVPassword.txtPassword_3.Text = "99999"
-        MyProject.Forms.MVPassword.butUnlock.PerformClick()
+        unlock("1234")
         Assert.True(pump_until(Function() meter_value("Tare Set") = 1, 10))
 
         Mon.chkResetTareEnb.Checked = True
         Mon.butResetTare.PerformClick()
         Assert.True(pump_until(Function() MyProject.Forms.MVPassword.Visible, 10))
-        MyProject.Forms.MVPassword.txtPassword_3.Text = "99999"
-        MyProject.Forms.MVPassword.butUnlock.PerformClick()
+        unlock("1234")
         Assert.True(pump_until(Function() meter_value("Tare Reset") = 1, 10))
+    End Sub
+
+    <Fact>
+    Public Sub Zero_through_the_password_form_on_a_strain_meter_sends_zero()
+        MeterOptions = "--password 1234"
+        start_monitor("Meter Data\Meter3__Default_file__.dft", 8)
+        Mon.chkSetTareEnb.Checked = True
+        Mon.butSetCHBTare.PerformClick()
+        Assert.True(pump_until(Function() MyProject.Forms.MVPassword.Visible, 10))
+        unlock("1234")
+        Assert.True(pump_until(Function() meter_value("Zero Set") = 1, 10))
+        Assert.Equal(0, meter_value("CHB Tare Set"))
     End Sub
 
     <Theory>
@@ -305,19 +328,51 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
-    Public Sub Total_resets_land_in_the_meter_the_grand_total_through_its_password()
-        start_monitor("Meter Data\Meter6__Default_file__.dft", 4, "TotalMode", New Byte() {1, 0}, "PassWordGTot", float(99999))
+    Public Sub Total_resets_land_in_the_meter_without_a_password()
+        start_monitor("Meter Data\Meter6__Default_file__.dft", 4, "TotalMode", New Byte() {1, 0})
         Mon.chkTotalResetEnb.Checked = True
         Mon.butTotalReset.PerformClick()
         Assert.True(pump_until(Function() meter_value("Reset Total") = 1, 10))
+        Assert.False(MyProject.Forms.MVPassword.Visible)
+    End Sub
 
+    <Fact>
+    Public Sub Total_resets_go_through_their_passwords()
+        MeterOptions = "--password 1234"
+        start_monitor("Meter Data\Meter6__Default_file__.dft", 4, "TotalMode", New Byte() {1, 0})
+        ' A refused password gives the program's retry prompt: Close gives up.
+        Dim closer As New Timer With {.Interval = 200, .Enabled = True}
+        Dim prompt As String = ""
+        AddHandler closer.Tick, Sub()
+                                    If Not MyProject.Forms.frmActStat.butCloseStat.Visible Then Return
+                                    closer.Dispose()
+                                    prompt = MyProject.Forms.frmActStat.txtActStatus.Text
+                                    MyProject.Forms.frmActStat.butCloseStat.PerformClick()
+                                End Sub
         Mon.chkGTotalResetEnb.Checked = True
         Mon.butGTotalReset.PerformClick()
         Assert.True(pump_until(Function() MyProject.Forms.MVPassword.Visible, 10))
         Assert.True(MyProject.Forms.MVPassword.txtPassword_GTot.Visible)
-        MyProject.Forms.MVPassword.txtPassword_GTot.Text = "99999"
-        MyProject.Forms.MVPassword.butUnlock.PerformClick()
+        unlock("4321")
+        Assert.Equal("Password has Failed to unlock", prompt)
+        Assert.Equal(0, meter_value("Reset GTotal"))
+        unlock("1234")
         Assert.True(pump_until(Function() meter_value("Reset GTotal") = 1, 10))
+
+        Mon.chkTotalResetEnb.Checked = True
+        Mon.butTotalReset.PerformClick()
+        Assert.True(pump_until(Function() MyProject.Forms.MVPassword.Visible, 10))
+        unlock("1234")
+        Assert.True(pump_until(Function() meter_value("Reset Total") = 1, 10))
+    End Sub
+
+    <Theory>
+    <InlineData("Meter Data\Meter5__Default_file__.dft", 3)>
+    <InlineData("Meter Data\Meter7__Default_file__.dft", 5)>
+    Public Sub Monitor_shows_the_batch_panel_of_a_shipped_batch_meter(ByVal dft As String, ByVal typeIndex As Integer)
+        start_monitor(dft, typeIndex)
+        Assert.True(Mon.panBatchControl.Visible And Mon.panBatchCount.Visible)
+        Assert.Equal("Preclose", Mon.lblPreCls.Text)
     End Sub
 
     <Fact>
@@ -332,9 +387,11 @@ Public Class MonitorTests
         Mon.chkStartBatchEnb.Checked = True
         Mon.butStartBatch.PerformClick()
         Assert.True(pump_until(Function() meter_value("Batch Start") = 1, 10))
+        ' The running batch makes Stop a pause button; stopping it resets the batch (8).
         Mon.chkStopBatchEnb.Checked = True
+        Assert.True(pump_until(Function() Mon.butStopBatch.Enabled And Mon.butStopBatch.Text = "Pause", 10))
         Mon.butStopBatch.PerformClick()
-        Assert.True(pump_until(Function() meter_value("Batch Stop") = 1, 10))
+        Assert.True(pump_until(Function() meter_value("Batch Stop") = 8 And Mon.butStartBatch.Enabled, 10))
     End Sub
 
     <Fact>

@@ -27,4 +27,25 @@ Public Class StartupStateTests
         MyProject.Forms.MVStartup.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub Desktop_shortcut_is_written_when_the_icon_name_changes()
+        Dim StateFile As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "MAStartup.bin")
+        Dim shortcut As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), MyProject.Forms.MVStartup.lblStartname.Text & ".lnk")
+        IO.File.Delete(StateFile)
+        IO.File.Delete(shortcut)
+        MyProject.Forms.SerialSupport.MeterPort.Close()
+        MyProject.Forms.MVStartup.Show()
+        Assert.Contains("Icon=" & System.Windows.Forms.Application.StartupPath, IO.File.ReadAllText(shortcut))
+        Assert.Equal("AppIcon.ico", MVUtilities.MVStartupState.LastIconName)
+        MyProject.Forms.MVStartup.Close()
+        MyProject.Forms.MVStartup.Dispose()
+
+        IO.File.Delete(shortcut)
+        MyProject.Forms.SerialSupport.MeterPort.Close()
+        MyProject.Forms.MVStartup.Show()
+        Assert.False(IO.File.Exists(shortcut))
+        MyProject.Forms.MVStartup.Close()
+        MyProject.Forms.MVStartup.Dispose()
+    End Sub
+
 End Class

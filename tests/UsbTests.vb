@@ -12,8 +12,11 @@ Public Class UsbTests
         Assert.Equal(0, p.ExitCode)
     End Sub
 
-    <Fact>
-    Public Sub Meter_jobs_run_over_the_USB_drive()
+    ''' <summary>
+    ''' Attaches the drive with a stand-in PD6300 (type index 4: the start window's type comes from
+    ''' the meter) on it, runs the job from the program's start and removes the drive again.
+    ''' </summary>
+    Private Shared Sub with_drive(ByVal job As Action(Of String))
         Dim root As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.Directory.Exists(IO.Path.Combine(root, "stubs", "MeterSim"))
             root = IO.Path.GetDirectoryName(root.TrimEnd(IO.Path.DirectorySeparatorChar))
@@ -23,7 +26,6 @@ Public Class UsbTests
         Dim drive As String = IO.Path.Combine(IO.Path.GetTempPath(), "MACOMM-" & name)
         Dim image As String = IO.Path.Combine(IO.Path.GetTempPath(), name & ".img")
         Dim dump As String = IO.Path.Combine(IO.Path.GetTempPath(), name & ".txt")
-        ' A PD6300 (type index 4): the start window's type comes from the meter.
         Dim dft As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Meter Data", "Meter6__Default_file__.dft")
 
         run("sh", String.Format("""{0}"" ""{1}"" ""{2}""", IO.Path.Combine(sim, "usb-drive.sh"), drive, image))
@@ -42,22 +44,11 @@ Public Class UsbTests
             Assert.True(pump_until(Function() IO.File.Exists(IO.Path.Combine(drive, "MODCOMM.bin")), 20))
             IO.File.Delete(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "MAStartup.bin"))
             MVUtilities.MVStartupState = New MVUtilities.MVSTART_UP
-            MyProject.Forms.MVStartup.Show()
-            Assert.True(pump_until(Function() MyProject.Forms.MVStartup.txtStatus.Text = "USB Connected", 30))
-            Assert.Equal("USB Connection", MyProject.Forms.MVStartup.ToolStripMenuItem1.Text)
-            Assert.True(pump_until(Function() Not USBSupport.CheckMeterType, 30))
-
-            MyProject.Forms.MVStartup.cmdConfig.PerformClick()
-            Assert.Equal("Data from Meter", MyProject.Forms.MVConfig.txtDataFileName.Text)
-            Assert.Equal(4, MyProject.Forms.MVStartup.cboMeterType.SelectedIndex)
-
-            Dim index As Integer = MVUtilities.get_dataframe_index("DisplayIntensity")
-            MVUtilities.ActiveData(index).ByteValue(0) = 5
-            Assert.Equal("Ok", MyProject.Forms.MVStartup.send_block_data(1, "DisplayIntensity"))
-            Assert.Contains("23=5", IO.File.ReadAllLines(dump))
+            ' A new start's drive scan counter starts at 0, whatever tests before this one left.
+            GetType(SerialSupport).GetField("USBScanCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(MyProject.Forms.SerialSupport, 0)
+            job(dump)
         Finally
             watchdog.Dispose()
-            MyProject.Forms.MVConfig.Visible = False
             If Not meter.HasExited Then meter.Kill()
             meter.WaitForExit()
             run("sh", String.Format("""{0}"" --remove ""{1}""", IO.Path.Combine(sim, "usb-drive.sh"), drive))
@@ -66,9 +57,54 @@ Public Class UsbTests
             IO.File.Delete(dump)
             ' The program goes back to the serial line once the drive is gone.
             pump_until(Function() Not MVUtilities.USBConnect, 10)
-            MyProject.Forms.MVStartup.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Meter_jobs_run_over_the_USB_drive()
+        with_drive(Sub(dump)
+                       ' Configure pressed while the start's meter check waits for the drive.
+                       Dim press As New Timer With {.Interval = 10, .Enabled = True}
+                       AddHandler press.Tick, Sub()
+                                                  If MyProject.Forms.SerialSupport.SendStatus <> SerialSupport.SEND_STATUS.SS_WF_RESPONSE Then Return
+                                                  press.Dispose()
+                                                  MyProject.Forms.MVStartup.cmdConfig.PerformClick()
+                                              End Sub
+                       MyProject.Forms.MVStartup.Show()
+                       Assert.True(pump_until(Function() MyProject.Forms.MVConfig.Visible, 30))
+                       Assert.Equal("USB Connection", MyProject.Forms.MVStartup.ToolStripMenuItem1.Text)
+                       Assert.Equal("Data from Meter", MyProject.Forms.MVConfig.txtDataFileName.Text)
+                       Assert.Equal(4, MyProject.Forms.MVStartup.cboMeterType.SelectedIndex)
+                       Assert.DoesNotContain("Meter connection or port setup", MyProject.Forms.MVStatus.txtStatus.Text)
+
+                       Dim index As Integer = MVUtilities.get_dataframe_index("DisplayIntensity")
+                       MVUtilities.ActiveData(index).ByteValue(0) = 5
+                       Assert.Equal("Ok", MyProject.Forms.MVStartup.send_block_data(1, "DisplayIntensity"))
+                       Assert.Contains("23=5", IO.File.ReadAllLines(dump))
+                       MyProject.Forms.MVConfig.Visible = False
+                   End Sub)
         Assert.False(MVUtilities.USBConnect)
+        MyProject.Forms.MVStartup.Close()
+        MyProject.Forms.MVStartup.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Removing_the_drive_at_the_start_window_goes_back_to_the_serial_line()
+        with_drive(Sub(dump)
+                       ' The start window already on the meter's type, as the last run left it.
+                       Dim n As Integer = FreeFile()
+                       FileOpen(n, IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "MAStartup.bin"), OpenMode.Binary)
+                       FilePut(n, New MVUtilities.MVSTART_UP With {.SerPort = "/dev/ttyUSB-gone", .MeterAddr = 247, .BaudRate = 5, .Parity = 3, .MeterTypeMask = MVUtilities.PG.PD6300})
+                       FileClose(n)
+                       MyProject.Forms.MVStartup.Show()
+                       Assert.True(pump_until(Function() Not USBSupport.CheckMeterType, 30))
+                       Assert.Equal("USB Connected", MyProject.Forms.MVStartup.txtStatus.Text)
+                   End Sub)
+        Assert.False(MVUtilities.USBConnect)
+        Assert.Equal("Connection", MyProject.Forms.MVStartup.ToolStripMenuItem1.Text)
+        Assert.Equal("", MyProject.Forms.MVStartup.txtStatus.Text)
+        MyProject.Forms.MVStartup.Close()
+        MyProject.Forms.MVStartup.Dispose()
     End Sub
 
 End Class

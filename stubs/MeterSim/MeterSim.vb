@@ -3,13 +3,20 @@
 ' folder). It holds a store of 16-bit registers, filled from a meter type's default file, and
 ' really keeps what is written to it.
 '
-'   MeterSim <default-file.dft> [--addr N] [--dump <file>]          serial: Modbus RTU on stdin/stdout
-'   MeterSim <default-file.dft> --usb <folder> [--dump <file>]      USB: answers <folder>/MODCOMM.bin
+'   MeterSim <default-file.dft> [--addr N] [--dump <file>] [--password N]   serial: Modbus RTU on stdin/stdout
+'   MeterSim <default-file.dft> --usb <folder> [--dump <file>] [--password N] USB: answers <folder>/MODCOMM.bin
 '
 ' Function 3 reads (0 for a register never set), function 16 writes, exception 1 for any other
 ' function. Writing 0xFF00 to register 9000 reloads the default file and moves the meter to
 ' address 247. --dump rewrites <file> with "register=value" lines (decimal) at start and after
 ' every write. Messages go to standard error only.
+'
+' The five passwords (PassWord1, 2, 3, Tot, GTot: a Single each, low word first, from register
+' 121) are kept apart from the registers, as the meter's front panel sets them; --password N sets
+' all five to N. A set password reads as 1 (its first byte nonzero), never as its value; a write
+' to it of another value than its own or that 1 is refused with exception 3. A password not set
+' takes what is written. The batch state (Batch Stop, 2021) reads 8, stopped, at start and after
+' Batch Stop is written, and 1, running, after Batch Start (2020).
 
 Imports System.Collections.Concurrent
 Imports System.Linq
@@ -36,12 +43,21 @@ Module MeterSim
     Const USB_ERROR As Byte = 32
     Const SERIAL_GAP_MS As Integer = 100
     Const USB_POLL_MS As Integer = 50
+    Const PASSWORD_REGISTER As Integer = 121
+    Const PASSWORD_COUNT As Integer = 5
+    Const PASSWORD_SET_MARK As UInteger = 1
+    Const BATCH_START_REGISTER As Integer = 2020
+    Const BATCH_STOP_REGISTER As Integer = 2021
+    Const BATCH_STOPPED As UShort = 8
+    Const BATCH_RUNNING As UShort = 1
 
     Private Registers As New SortedDictionary(Of Integer, UShort)
     Private DefaultFile As String = ""
     Private DumpFile As String = ""
     Private MeterAddress As Integer = 1
     Private ResetPending As Boolean = False
+    ' Each password as the two words of its Single, low word first; 0 = not set.
+    Private Passwords(PASSWORD_COUNT - 1) As UInteger
 
     Function Main(ByVal args() As String) As Integer
         Dim usbFolder As String = ""
@@ -62,6 +78,13 @@ Module MeterSim
                     i += 1
                     If i >= args.Length Then Return usage()
                     usbFolder = args(i)
+                Case "--password"
+                    i += 1
+                    Dim password As Single
+                    If i >= args.Length OrElse Not Single.TryParse(args(i), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, password) Then Return usage()
+                    For k As Integer = 0 To PASSWORD_COUNT - 1
+                        Passwords(k) = BitConverter.ToUInt32(BitConverter.GetBytes(password), 0)
+                    Next
                 Case Else
                     If args(i).StartsWith("--") OrElse DefaultFile <> "" Then Return usage()
                     DefaultFile = args(i)
@@ -89,7 +112,7 @@ Module MeterSim
     End Function
 
     Private Function usage() As Integer
-        log("usage: MeterSim <default-file.dft> [--addr N] [--usb <folder>] [--dump <file>]")
+        log("usage: MeterSim <default-file.dft> [--addr N] [--usb <folder>] [--dump <file>] [--password N]")
         Return 2
     End Function
 
@@ -147,6 +170,7 @@ Module MeterSim
                 End If
             End If
         Next
+        Registers(BATCH_STOP_REGISTER) = BATCH_STOPPED
     End Sub
 
     Private Function byte_at(ByVal bytes() As Byte, ByVal index As Integer) As Integer
@@ -156,8 +180,20 @@ Module MeterSim
 
     Private Function read_register(ByVal reg As Integer) As UShort
         Dim value As UShort = 0
+        Dim slot As Integer = password_slot(reg)
+        If slot >= 0 Then
+            ' A set password shows only that it is set: 1 in its low word.
+            If Passwords(slot) <> 0 AndAlso (reg - PASSWORD_REGISTER) Mod 2 = 0 Then Return CUShort(PASSWORD_SET_MARK)
+            Return 0
+        End If
         Registers.TryGetValue(reg, value)
         Return value
+    End Function
+
+    ''' <summary>The password (0 to 4) a register belongs to, or -1.</summary>
+    Private Function password_slot(ByVal reg As Integer) As Integer
+        If reg < PASSWORD_REGISTER OrElse reg >= PASSWORD_REGISTER + 2 * PASSWORD_COUNT Then Return -1
+        Return (reg - PASSWORD_REGISTER) \ 2
     End Function
 
     ''' <summary>Rewrites the dump file (if any) with one "register=value" line per register held.</summary>
@@ -220,10 +256,26 @@ Module MeterSim
         Dim byteCount As Integer = pdu(5)
         If qty > 123 OrElse byteCount <> 2 * qty OrElse pdu.Length < 6 + byteCount Then Return exception_reply(fc, 3)
         If start + qty > 65536 Then Return exception_reply(fc, 2)
+        ' The passwords the write holds whole; a set one takes only itself or its mark.
+        Dim written As New Dictionary(Of Integer, UInteger)
+        For i As Integer = 0 To qty - 2
+            Dim slot As Integer = password_slot(start + i)
+            If slot >= 0 AndAlso (start + i - PASSWORD_REGISTER) Mod 2 = 0 Then
+                Dim value As UInteger = ((CUInt(pdu(8 + 2 * i)) << 8) Or pdu(9 + 2 * i)) << 16 Or (CUInt(pdu(6 + 2 * i)) << 8) Or pdu(7 + 2 * i)
+                If Passwords(slot) <> 0 AndAlso value <> Passwords(slot) AndAlso value <> PASSWORD_SET_MARK Then Return exception_reply(fc, 3)
+                written(slot) = value
+            End If
+        Next
+        For Each pair In written
+            If Passwords(pair.Key) = 0 Then Passwords(pair.Key) = pair.Value
+        Next
         For i As Integer = 0 To qty - 1
             Dim value As Integer = (CInt(pdu(6 + 2 * i)) << 8) Or pdu(7 + 2 * i)
+            If password_slot(start + i) >= 0 Then Continue For
             Registers(start + i) = CUShort(value)
             If start + i = RESET_REGISTER AndAlso value = RESET_VALUE Then ResetPending = True
+            If start + i = BATCH_STOP_REGISTER Then Registers(start + i) = BATCH_STOPPED
+            If start + i = BATCH_START_REGISTER Then Registers(BATCH_STOP_REGISTER) = BATCH_RUNNING
         Next
         write_dump()
         Return New Byte() {16, pdu(1), pdu(2), pdu(3), pdu(4)}

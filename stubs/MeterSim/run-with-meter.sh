@@ -2,7 +2,7 @@
 # Starts the stand-in meter as a chosen type on a pseudo terminal linked at /dev/ttyUSB<n> and the
 # program beside it (on $DISPLAY), with the serial-line shim. Pick that port in Connection.
 #
-#   run-with-meter.sh <type-index 0-10 | default-file.dft> [address]
+#   run-with-meter.sh <type-index 0-10 | default-file.dft> [address [stand-in options]]
 #
 # The type index is the place in the start window's meter type list (0 = PD6000 ... 4 = PD6300).
 # The stand-in's registers are written to registers.txt in its folder (printed) after every write.
@@ -21,16 +21,17 @@ case "$1" in
         # Default files are named by MeterSelIndex, which differs from the list place.
         sel=(0 2 4 5 6 7 8 9 3 10 11)
         dft="$out/Meter Data/Meter${sel[$1]}__Default_file__.dft" ;;
-    *) echo "usage: run-with-meter.sh <type-index 0-10 | default-file.dft> [address]" >&2; exit 2 ;;
+    *) echo "usage: run-with-meter.sh <type-index 0-10 | default-file.dft> [address [stand-in options]]" >&2; exit 2 ;;
 esac
 addr="${2:-247}"
+shift $(($# < 2 ? $# : 2))
 
 dir=$(mktemp -d)
 cp "$dft" "$dir/meter.dft"
 port=/dev/ttyUSB$((RANDOM % 900 + 100))
 while [ -e "$port" ]; do port=/dev/ttyUSB$((RANDOM % 900 + 100)); done
 socat pty,raw,echo=0,link="$port" \
-    "EXEC:mono $root/stubs/MeterSim/bin/Debug/net48/MeterSim.exe $dir/meter.dft --addr $addr --dump $dir/registers.txt" &
+    "EXEC:mono $root/stubs/MeterSim/bin/Debug/net48/MeterSim.exe $dir/meter.dft --addr $addr --dump $dir/registers.txt${*:+ $*}" &
 meter=$!
 trap 'kill $meter 2>/dev/null; wait $meter 2>/dev/null' EXIT
 echo "meter at address $addr on $port, registers in $dir/registers.txt"
