@@ -89,6 +89,8 @@ Partial Public Class MVConfig
 
         txtFilterValue.Visible = False
         txtFilterValue.Enabled = False
+        lblFilterValue.Visible = False
+        lblFilterValue.Enabled = False
         txtBypass.Visible = False
         txtBypass.Enabled = False
         lblBypass.Visible = False
