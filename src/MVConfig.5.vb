@@ -219,7 +219,7 @@ Partial Public Class MVConfig
     End Sub
 
     Private Sub cboDegC_F_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDegC_F.SelectedIndexChanged
-        If Not NoControlFix Then Exit Sub
+        If NoControlFix Then Exit Sub
 
         Dim index As Integer
         Dim DFIndex As Integer

@@ -119,6 +119,14 @@ Public Class ConfigureTests
         Assert.Equal(4000, BitConverter.ToInt32(data("AoutOutput_1").ByteValue, 0))
         enter(cf.txtAoutOutput_1, "5")
         Assert.Equal(5000, BitConverter.ToInt32(data("AoutOutput_1").ByteValue, 0))
+
+        ' The temperature meter keeps the chosen unit in bit 7 of InputMode.
+        cf.ChangeMeterTypeToolStripMenuItem.PerformClick()
+        cf = configure(6)
+        cf.cboDegC_F.SelectedIndex = 1
+        Assert.Equal(&H80, data("InputMode").ByteValue(0) And &H80)
+        cf.cboDegC_F.SelectedIndex = 0
+        Assert.Equal(0, data("InputMode").ByteValue(0) And &H80)
     End Sub
 
     <Fact>
