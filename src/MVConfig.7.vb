@@ -496,8 +496,8 @@ Partial Public Class MVConfig
                     lblBatchUpDn.Visible = False
                 End If
             Else
-                ' Xor flips only bit 0 of the DUAL total mode, and the other bits are kept.
-                ActiveData(dataIndex).ByteValue(0) = ActiveData(dataIndex).ByteValue(0) Xor &H1S ' flip bits
+                ' And clears only bit 0 of the DUAL total mode, and the other bits are kept.
+                ActiveData(dataIndex).ByteValue(0) = ActiveData(dataIndex).ByteValue(0) And &HFES ' turn off bit
             End If
             enable_disable_totals()
             set_DP_controls()
