@@ -458,6 +458,11 @@ Partial Public Class MVConfig
             Do Until SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_IDLE Or SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR
                 Application.DoEvents()
             Loop
+            If SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR Then
+                MVStatus.show_error("Error: Could not read batch status", 0)
+                Me.txtConfigStatus.Text = "Error: Could not read batch status"
+                Exit Sub
+            End If
             index = get_dataframe_index("Batch Stop")  'get Batch Stop data
             ' A Batch Stop byte of 8 means the batch is reset. Any other value aborts before any
             ' password or mode data is sent.
@@ -528,6 +533,11 @@ Partial Public Class MVConfig
             Do Until SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_IDLE Or SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR
                 Application.DoEvents()
             Loop
+            If SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR Then
+                MVStatus.show_error("Error: Could not read batch status", 0)
+                Me.txtConfigStatus.Text = "Error: Could not read batch status"
+                Exit Sub
+            End If
             index = get_dataframe_index("Batch Stop")  'get Batch Stop data
             If ActiveData(index).ByteValue(0) <> 8 Then  'check if batch is reset
                 MVStatus.show_error("Error: Batch is running, stop batch to change settings", 0)
