@@ -90,6 +90,8 @@ Partial Public Class MVConfig
             ' character again.
             w = 0
         End If
+        sFormat.Dispose()
+        PagePrintFont.Dispose()
     End Sub
 
     ''' <summary>
@@ -530,8 +532,8 @@ Partial Public Class MVConfig
                 If sLen <> 0 Then
 
                     If sStart + sLen < Len(locControl.Text) Then
-                        locControl.Text = Mid(locControl.Text, sLen)
-                        Mid(locControl.Text, 1, 1) = Chr(locChar)
+                        locControl.Text = Mid(locControl.Text, 1, sStart + 1) & Mid(locControl.Text, sStart + sLen + 1)
+                        Mid(locControl.Text, sStart + 1, 1) = Chr(locChar)
                         strLen = chk_limits_2(locControl, locstr, 0)
                         locStart = sStart + 1
                     Else
@@ -570,8 +572,8 @@ Partial Public Class MVConfig
                 If sLen <> 0 Then
 
                     If sStart + sLen < Len(locControl.Text) Then
-                        locControl.Text = Mid(locControl.Text, sLen)
-                        Mid(locControl.Text, 1, 1) = Chr(locChar)
+                        locControl.Text = Mid(locControl.Text, 1, sStart + 1) & Mid(locControl.Text, sStart + sLen + 1)
+                        Mid(locControl.Text, sStart + 1, 1) = Chr(locChar)
                         strLen = chk_limits_2(locControl, locstr, 0)
                         locStart = sStart + 1
                     Else

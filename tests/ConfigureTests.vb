@@ -108,6 +108,10 @@ Public Class ConfigureTests
         Assert.Equal(2, data("RateDP").ByteValue(0))
         Assert.Equal("10.00", MVUtilities.txtSetPoint(0).Text)
         Assert.Equal("10.00", cf.txtAoutDisp_2.Text)
+        ' A key typed over a selection inside the text takes the selection's place only.
+        MVUtilities.txtSetPoint(0).Select(3, 1)
+        type_in(MVUtilities.txtSetPoint(0), "5")
+        Assert.Equal("10.50", MVUtilities.txtSetPoint(0).Text)
 
         enter(cf.txtEngUnits, "GPM")
         Assert.Equal(AscW("M"c), CInt(data("EngUnits D3").ByteValue(0)))
