@@ -737,7 +737,7 @@ Module MVLabelChoices
         End If
 
         'setup array values for cboDigOUt
-        ReDim DigOMBXlate(firstValue.Length + relc + secondValue.Length + 1 - 1)
+        ReDim DigOMBXlate(firstValue.Length + relc + secondValue.Length - 1)
         ' Output table order is first list, the four alarm relays (&HF to &H12) when relc is set,
         ' then second list. There is no menu, force-on or third block. cboDigOut below must add
         ' its strings in the same order.
@@ -891,7 +891,7 @@ Module MVLabelChoices
             temppunch = ActiveData(DataIndex).ByteValue(0)
             ' &H8 and &H9 are the Reset Total and Reset GTotal key codes. On a dual meter, a
             ' locChan other than 1 or 2 clears nothing.
-            If Not MeterType_DUAL() And (temppunch = &H8 Or temppunch = &H9 Or temppunch = &H2C) Then
+            If Not MeterType_DUAL() And (temppunch = &H8 Or temppunch = &H9 Or temppunch = If(IntSfwrRev >= 4500, &H30, &H2C)) Then
                 is_invalidDIO = True
             ElseIf MeterType_DUAL() And locChan = &H1 And (temppunch = &H30 Or temppunch = &H31 Or _
                     temppunch = &H34 Or temppunch = &H35) Then
