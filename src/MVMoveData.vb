@@ -122,6 +122,8 @@ Module MVMoveData
 
         Else
             MVConfig.txtConfigStatus.text = "Excel bad meter type error"
+            xlsApp.Quit()
+            NAR(xlsApp)
             Exit Sub
         End If
 
@@ -153,6 +155,7 @@ Module MVMoveData
 
                 MVConfig.txtConfigStatus.Text = "Loading Excel scales"
 
+                Try
                 xlsBooks = xlsApp.Workbooks.Open(MVStartup.OpenFileDialog1.FileName)
 
                 ' The table must be on a worksheet named Sheet1.
@@ -558,7 +561,11 @@ Module MVMoveData
 
                         Else
                             ' set PV2 scale to minimum 2 entries
-                            MVConfig.cboNumPV2Points.SelectedIndex = 0
+                            If MeterType_DUAL() Then
+                                MVConfig.cboNumCHBPoints.SelectedIndex = 0
+                            Else
+                                MVConfig.cboNumPV2Points.SelectedIndex = 0
+                            End If
                             ' Index 0 of the point count combo means 2 points, the same size the
                             ' grid is set to here.
                             If ScaleTypeCHB = MA_SCALE Then
@@ -738,6 +745,13 @@ Module MVMoveData
                 NAR(xlsApp.Workbooks)
                 xlsApp.Quit()
                 NAR(xlsApp)
+                Catch ex As Exception
+                    If xlsBooks IsNot Nothing Then xlsBooks.Close(False)
+                    NAR(xlsBooks)
+                    xlsApp.Quit()
+                    NAR(xlsApp)
+                    Throw
+                End Try
 
             Else
                 MVConfig.txtConfigStatus.Text = "Excel file name error"
@@ -1070,6 +1084,12 @@ Module MVMoveData
             TypeStr = "{" & MeterTypeArray(MVStartup.cboMeterType.SelectedIndex).PrivLableName & " Strain Mode}." & SheetType
         Else
             MVConfig.txtConfigStatus.text = "Excel bad neter type error"
+            NAR(xlsrng)
+            NAR(xlsSheet)
+            xlsBooks.Close(False)
+            NAR(xlsBooks)
+            xlsApp.Quit()
+            NAR(xlsApp)
             Exit Sub
         End If
 
@@ -2062,9 +2082,9 @@ Module MVMoveData
 
                 MVConfig.PrintMVConfig.Print()
 
+                MVConfig.txtConfigStatus.Text = "Print complete"
             End If
 
-            MVConfig.txtConfigStatus.Text = "Print complete"
         Catch ex As Exception
 
             ' Any exception from the dialog or the print job is reported with this one message.
