@@ -21,8 +21,8 @@ Public Class MVPassword
         Me.Close()
     End Sub
     ''' <summary>
-    ''' Each flagged block below runs in turn. Me.Close does not leave this handler, so a later
-    ''' flagged block still runs after an earlier one has closed the form.
+    ''' Each flagged block below runs in turn. A block that closes the form also leaves this
+    ''' handler, so no later flagged block runs after the form has closed.
     ''' </summary>
     Private Sub butUnlock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butUnlock.Click
 
@@ -65,6 +65,7 @@ Public Class MVPassword
                 ' is not resent and check_mon_PW stays set.
                 Me.Visible = False
                 Me.Close()
+                Exit Sub
             Catch ex As Exception
                 MVStatus.show_error("Error - User must use numeric characters only", 200)
                 txtPWStatus.Text = "Error - User must use numeric characters only"
@@ -108,6 +109,7 @@ Public Class MVPassword
 
                 Me.Visible = False
                 Me.Close()
+                Exit Sub
             Catch ex As Exception
                 MVStatus.show_error("Error - User must use numeric characters only", 200)
                 txtPWStatus.Text = "Error - User must use numeric characters only"
@@ -149,6 +151,7 @@ Public Class MVPassword
 
                 Me.Visible = False
                 Me.Close()
+                Exit Sub
             Catch ex As Exception
                 MVStatus.show_error("Error - User must use numeric characters only", 200)
                 txtPWStatus.Text = "Error - User must use numeric characters only"
@@ -189,6 +192,7 @@ Public Class MVPassword
 
                 Me.Visible = False
                 Me.Close()
+                Exit Sub
             Catch ex As Exception
                 MVStatus.show_error("Error - User must use numeric characters only", 200)
                 txtPWStatus.Text = "Error - User must use numeric characters only"

@@ -232,6 +232,8 @@ Public Class MeterJobTests
             raise(password.butUnlock, "OnClick")
             Assert.False(password.Visible)
             Assert.Equal("Password restored", config.txtConfigStatus.Text)
+            ' One send: no other password's block runs it again after the form has closed.
+            Assert.Equal("Sending meter data  -  Complete", MyProject.Forms.frmActStat.txtActStatus.Text)
             Assert.Equal(3, meter.Registers()(23))
         End Using
     End Sub
