@@ -257,12 +257,16 @@ Partial Module MVUtilities
         MVConfig.radPulseIn.Visible = False
         MVConfig.radCurrentInput.Visible = False
         MVConfig.radCurrentInput.Visible = False
+        MVConfig.radCurrentInput.Enabled = True
         MVConfig.radVoltageInput.Visible = False
         MVConfig.radVoltageInput.Visible = False
+        MVConfig.radVoltageInput.Enabled = True
         MVConfig.radCHBCurrentInput.Visible = False
         MVConfig.radCHBCurrentInput.Visible = False
+        MVConfig.radCHBCurrentInput.Enabled = True
         MVConfig.radCHBVoltageInput.Visible = False
         MVConfig.radCHBVoltageInput.Visible = False
+        MVConfig.radCHBVoltageInput.Enabled = True
         MVConfig.radCHBPulseIn.Visible = False
         MVConfig.radCHBPulseIn.Visible = False
 
@@ -315,8 +319,8 @@ Partial Module MVUtilities
                     MVConfig.lblCHBUnits.Text = "Ch B Units"
                     MVConfig.lblCHCUnits.Text = "Ch C Units"
                 Else
-                    MVConfig.lblEngUnits.Text = "Volts Units"
-                    MVConfig.lblCHBUnits.Text = "Amps Units"
+                    MVConfig.lblEngUnits.Text = "Amps Units"
+                    MVConfig.lblCHBUnits.Text = "Volts Units"
                     MVConfig.lblCHCUnits.Text = "Power Units"
                     MVConfig.tabCHAGenSet.Text = "Amps"
                     MVConfig.tabCHBGenSet.Text = "Volts"
