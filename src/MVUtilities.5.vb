@@ -139,7 +139,7 @@ Partial Module MVUtilities
             firstMonStr = {"Amps", "Volts", "Power", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
             secondMonStr = {"Amps Max", "Amps Min", "Volts Max", "Volts Min", "Power Max", "Power Min", "None"}
             MeterUnitsIndex_A = {1, 4, 7, 20, 21, 22, 23}
-            MeterUnitsIndex_B = {1, 1, 2, 2, 3, 3, 0}
+            MeterUnitsIndex_B = {1, 1, 4, 4, 7, 7, 0}
         ElseIf MeterType_DUAL() Then
             firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
             secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch A Gross", "Ch A Net/Gross", "Ch B Gross", "Ch B Net/Gross", "Modbus"}
@@ -434,12 +434,12 @@ Partial Module MVUtilities
 
             ElseIf (DispTotalMode And &H3) = 1 Then
                 firstStr = {"Ch A Rate", "Ch B Rate", "Ch C", "Ch A Total", "Ch A Grand Total", "Ch A Max", "Ch A Min", "Ch B Max", "Ch B Min", "Ch A or B Max", "Ch A or B Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-                firstValue = {0, 14, 15, 4, 20, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
+                firstValue = {0, 14, 15, 4, 5, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
                 firstList = {6, 15, METER_OP_AOUT_CH3, 7, 8, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
 
             ElseIf (DispTotalMode And &H3) = 2 Then
                 firstStr = {"Ch A Rate", "Ch B Rate", "Ch C", "Ch B Total", "Ch B Grand Total", "Ch A Max", "Ch A Min", "Ch B Max", "Ch B Min", "Ch A or B Max", "Ch A or B Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-                firstValue = {0, 14, 15, 4, 20, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
+                firstValue = {0, 14, 15, 20, 21, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
                 firstList = {6, 15, METER_OP_AOUT_CH3, 17, 18, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
 
             ElseIf (DispTotalMode And &H3) = 3 Then            'corrected setpoint total for ch B and added same list to single meter type
