@@ -1807,6 +1807,10 @@ Module MVUtilities_2
 
     Catch ex As Exception
       MVStatus.show_error("Default File Save Error", 0)
+      Try
+        FileClose(1)          'close default file if open
+      Catch e As Exception
+      End Try
     End Try
 
   End Sub
@@ -2633,6 +2637,7 @@ Module MVUtilities_2
           If sReqString <> "Ok" Then
             WFSendCount = False                'indicate that we are NOT sending a count item
             SerialSupport.SendOvrdFlag = SerialSupport.REC_STATUS.S_REC_NO_ERR       'enable RecTimeOut error
+            send_count_data = "Comm error"
             Exit Function
           End If
           SerialSupport.SendOvrdFlag = SerialSupport.REC_STATUS.S_REC_NO_ERR       'enable RecTimeOut error at end of send
@@ -2654,6 +2659,7 @@ Module MVUtilities_2
             If sReqString <> "Ok" Then
               SerialSupport.SendOvrdFlag = SerialSupport.REC_STATUS.S_REC_NO_ERR       'enable RecTimeOut error
               WFSendCount = False                'indicate that we are NOT sending a count item
+              send_count_data = "Comm error"
               Exit Function
             End If
           End If
