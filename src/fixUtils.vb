@@ -36,7 +36,6 @@ Partial Module fixUtil
                 Else
                     MVConfig.lblExponent.Visible = True
                 End If
-                MVConfig.lblCHAExponent.Visible = True
                 MVConfig.txtExponent.Visible = True
                 MVConfig.txtExponent.Enabled = True
             ElseIf funcIndex = 3 Then
@@ -135,7 +134,7 @@ Partial Module fixUtil
         If MeterType_PULSE() Then
             tstStr = "BypassValue"
             index = get_dataframe_index(tstStr)
-            ActiveData(index).ByteValue = BitConverter.GetBytes(dataS)
+            ActiveData(index).ByteValue = BitConverter.GetBytes(CUShort(2))
             ActiveData(index).StrValue = "2"
         End If
 
@@ -991,7 +990,7 @@ Partial Module fixUtil
         End Select
 
         If pick_dec_feet_format(tstIndex) Then
-            tstStr = convert_decimal_to_feet(tstStr, tstIndex, ",")
+            tstControl.Text = convert_decimal_to_feet(tstStr, tstIndex, ",")
         Else
             tstControl.Text = tstStr
         End If
@@ -1624,6 +1623,7 @@ Partial Module fixUtil
     ''' </summary>
     Public Function convert_feet_to_decimal(ByRef feetIn As String, ByVal dataIndex As Integer) As String
         Dim feet, inches, fractions, denom As Single
+        Dim isNeg As Boolean
 
         Dim fData() As String = New String(10) {}
 
@@ -1646,6 +1646,7 @@ Partial Module fixUtil
                 fractions = 0
             End Try
             feet = fractions
+            isNeg = fData(0).Trim().StartsWith("-")
 
             If fData.Length > 1 Then
                 Try
@@ -1657,7 +1658,7 @@ Partial Module fixUtil
                 Catch ex As Exception
                     fractions = 0
                 End Try
-                feet += fractions
+                If isNeg Then feet -= fractions Else feet += fractions
 
             End If
 
@@ -1671,7 +1672,7 @@ Partial Module fixUtil
                 Catch ex As Exception
                     fractions = 0
                 End Try
-                feet += fractions
+                If isNeg Then feet -= fractions Else feet += fractions
             End If
             convert_feet_to_decimal = feet.ToString
         Else
