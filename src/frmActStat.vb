@@ -20,12 +20,21 @@ Public Class frmActStat
     Dim OKFlag As String 'Select string
     Dim UpdateVersion As String
     Dim CallCreateNewFlag As Boolean
+    Dim StatFont As Font
+    Dim StatColor As Color
     ''' <summary>
     ''' Load runs once, on first show; later calls only toggle Visible.
     ''' </summary>
     Private Sub frmActStat_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         butActStat.Visible = False
         tmrStatusTime.Enabled = False
+    End Sub
+
+    Private Sub restore_stat_style()
+        If StatFont IsNot Nothing Then
+            txtActStatus.Font = StatFont
+            txtActStatus.ForeColor = StatColor
+        End If
     End Sub
 
     Public Sub close_retry(ByRef locMess As String)
@@ -69,6 +78,7 @@ Public Class frmActStat
         txtActStatus.Text = locMess
         ' Puts the caret after the text so none of it shows as selected.
         txtActStatus.Select(Len(locMess), 0)
+        restore_stat_style()
         ErrorAction = ERROR_ACTION.EA_NONE
         ' Blocks the caller while still pumping messages until a button sets ErrorAction. It is
         ' reset to NONE first so a value left from an earlier prompt cannot end the wait at once.
@@ -111,6 +121,7 @@ Public Class frmActStat
         Me.Text = "Status"
         txtActStatus.Text = locMess
         txtActStatus.Select(Len(locMess), 0)
+        restore_stat_style()
         ' Repaints now because the caller may stay busy without pumping messages.
         txtActStatus.Refresh()
         ' locTO selects the close mode. 0 shows a Close button, a negative value leaves the window
@@ -162,7 +173,11 @@ Public Class frmActStat
         butWFCancel.Visible = False
         butWFCancel.Enabled = False
 
-        ' The bold red font is never restored by any method here, so later messages keep it.
+        ' The bold red font is restored by the next message of another kind.
+        If StatFont Is Nothing Then
+            StatFont = txtActStatus.Font
+            StatColor = txtActStatus.ForeColor
+        End If
         txtActStatus.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold)
         txtActStatus.ForeColor = Color.Red
         txtActStatus.Text = locMess
@@ -208,6 +223,7 @@ Public Class frmActStat
         butOK.Enabled = True
         butCancel.Visible = True
         butOK.Visible = True
+        restore_stat_style()
         Me.Text = "Confirm"
         txtActStatus.Text = locMess
         txtActStatus.Select(Len(locMess), 0)
@@ -346,6 +362,7 @@ Public Class frmActStat
         Me.Text = "Confirm"
         txtActStatus.Text = locMess
         txtActStatus.Select(Len(locMess), 0)
+        restore_stat_style()
         Me.Visible = True
         Me.Enabled = True
     End Sub
@@ -383,6 +400,7 @@ Public Class frmActStat
         Me.Text = "Create or Append to Log"
         txtActStatus.Text = locMess
         txtActStatus.Select(Len(locMess), 0)
+        restore_stat_style()
         Me.Visible = True
         Me.Enabled = True
     End Sub
