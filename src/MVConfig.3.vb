@@ -208,10 +208,14 @@ Partial Public Class MVConfig
                     Do While SerialSupport.SendStatus <> SerialSupport.SEND_STATUS.SS_IDLE And SerialSupport.SendStatus <> SerialSupport.SEND_STATUS.SS_COMM_ERROR
                         Application.DoEvents()
                     Loop
+                    If SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR Then
+                        MVStatus.show_error("Error: Could not read batch status", 0)
+                        txtConfigStatus.Text = "Error: Could not read batch status"
+                        Exit Sub
+                    End If
 
                     DFIndex = get_dataframe_index("Batch Stop")
-                    ' Only a first reply byte of 8 lets the send continue. After a comm error,
-                    ' whatever value is left in the frame decides.
+                    ' Only a first reply byte of 8 lets the send continue.
                     If ActiveData(DFIndex).ByteValue(0) <> 8 Then
                         MVStatus.show_error("Error: Batch is running, stop batch to change settings", 0)
                         txtConfigStatus.Text = "Error: Batch is running"
@@ -278,9 +282,9 @@ Partial Public Class MVConfig
     End Sub
 
     ''' <summary>
-    ''' Returns 0 when the port test fails, when a batch is running, or when the password read is
-    ''' abandoned. Returns 1 when no password is set and 2 when at least one is set. The port is
-    ''' always tested here, even over USB.
+    ''' Returns 0 when the port test fails, when a batch runs or its state can't be read, or when
+    ''' the password read is abandoned. Returns 1 when no password is set and 2 when at least one
+    ''' is set. The port is always tested here, even over USB.
     ''' </summary>
     Private Function check_PW_set() As Integer
         Dim lastindex As Integer
@@ -300,6 +304,11 @@ Partial Public Class MVConfig
             Do While SerialSupport.SendStatus <> SerialSupport.SEND_STATUS.SS_IDLE And SerialSupport.SendStatus <> SerialSupport.SEND_STATUS.SS_COMM_ERROR
                 Application.DoEvents()
             Loop
+            If SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR Then
+                MVStatus.show_error("Error: Could not read batch status", 0)
+                txtConfigStatus.Text = "Error: Could not read batch status"
+                Exit Function
+            End If
 
             DFIndex = get_dataframe_index("Batch Stop")
             If ActiveData(DFIndex).ByteValue(0) <> 8 Then

@@ -964,6 +964,11 @@ Public Class MVStartup
             Do Until (SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_IDLE) Or (SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR)
                 Application.DoEvents()
             Loop
+            If SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR Then
+                MVStatus.show_error("Error: Could not read batch status", 0)
+                send_block_data = "Error: Could not read batch status"
+                Exit Function
+            End If
             LocIndex = get_dataframe_index("Batch Stop")
             If ActiveData(LocIndex).ByteValue(0) <> (&H8) Then
                 MVStatus.show_error("Error: Batch is running, stop batch to change settings", 0)
