@@ -135,7 +135,7 @@ Partial Public Class MVConfig
         If verify_result = MVStartup.CHK_MTYPE.METER_OK Then
             frmActStat.action_status("Loading meter data - Please wait", 12000)
             txtConfigStatus.Text = "Loading meter data - Please wait"
-            ' Retries until the read returns "Ok". Only ErrorAction = 1 abandons the read; any
+            ' Retries until the read returns "Ok". Only ErrorAction EA_CLOSE abandons the read; any
             ' other value retries.
             Do
                 sysmsg = MVStartup.get_meter_all()
@@ -143,7 +143,7 @@ Partial Public Class MVConfig
                     Exit Do
                 Else
                     MVStatus.show_error(sysmsg, 0)
-                    If ErrorAction = 1 Then Exit Sub
+                    If ErrorAction = ERROR_ACTION.EA_CLOSE Then Exit Sub
                 End If
             Loop
 
@@ -234,7 +234,7 @@ Partial Public Class MVConfig
                         Exit Do
                     Else
                         MVStatus.show_error(sysmsg, 0)
-                        If ErrorAction = 1 Then Exit Sub
+                        If ErrorAction = ERROR_ACTION.EA_CLOSE Then Exit Sub
                     End If
                 Loop
 
@@ -258,9 +258,9 @@ Partial Public Class MVConfig
                             Exit Do
                         Else
                             ' Unlike the meter read, a failed send is reported through
-                            ' close_retry. ErrorAction = 1 abandons the send.
+                            ' close_retry. ErrorAction EA_CLOSE abandons the send.
                             frmActStat.close_retry(sysmsg)
-                            If ErrorAction = 1 Then Exit Sub
+                            If ErrorAction = ERROR_ACTION.EA_CLOSE Then Exit Sub
                         End If
                     Loop
 
@@ -327,7 +327,7 @@ Partial Public Class MVConfig
                 Exit Do
             Else
                 frmActStat.close_retry(sysmsg)
-                If ErrorAction = 1 Then Exit Function
+                If ErrorAction = ERROR_ACTION.EA_CLOSE Then Exit Function
             End If
         Loop
 

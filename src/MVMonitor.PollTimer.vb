@@ -425,12 +425,12 @@ Partial Public Class MVMonitor
                             ActiveData(temp).ByteValue(0) = 1
                             ActiveData(temp).ByteValue(1) = 0
                             ' Repeats the send until it returns "Ok" or close_retry leaves
-                            ' ErrorAction at 1; any other ErrorAction value sends again.
+                            ' ErrorAction at EA_CLOSE; any other ErrorAction value sends again.
                             Do
                                 ADStatus = MVStartup.send_command(1, "Tare Set")
                                 If (ADStatus = "Ok") Then Exit Do
                                 frmActStat.close_retry(ADStatus)
-                            Loop Until (ErrorAction = 1)
+                            Loop Until (ErrorAction = ERROR_ACTION.EA_CLOSE)
                         ElseIf temp = 1 Then
                             check_mon_PW = True
                             MVPassword.Visible = True
@@ -460,7 +460,7 @@ Partial Public Class MVMonitor
                                 ADStatus = MVStartup.send_command(1, "Tare Reset")
                                 If (ADStatus = "Ok") Then Exit Do
                                 frmActStat.close_retry(ADStatus)
-                            Loop Until (ErrorAction = 1)
+                            Loop Until (ErrorAction = ERROR_ACTION.EA_CLOSE)
                         ElseIf temp = 1 Then
                             check_mon_PW = True
                             MVPassword.Visible = True
@@ -495,7 +495,7 @@ Partial Public Class MVMonitor
 
                                 If (ADStatus = "Ok") Then Exit Do
                                 frmActStat.close_retry(ADStatus)
-                            Loop Until (ErrorAction = 1)
+                            Loop Until (ErrorAction = ERROR_ACTION.EA_CLOSE)
                         ElseIf temp = 1 Then
                             check_mon_PW = True
                             MVPassword.Visible = True
@@ -519,7 +519,7 @@ Partial Public Class MVMonitor
                                 ADStatus = MVStartup.send_command(1, "Reset Total")
                                 If ADStatus = "Ok" Then Exit Do
                                 frmActStat.close_retry(ADStatus)
-                            Loop Until ErrorAction = 1
+                            Loop Until ErrorAction = ERROR_ACTION.EA_CLOSE
                         ElseIf temp = 1 Then
                             check_mon_PW = True
                             MVPassword.Visible = True
@@ -543,7 +543,7 @@ Partial Public Class MVMonitor
                                 ADStatus = MVStartup.send_command(1, "Reset GTotal")
                                 If ADStatus = "Ok" Then Exit Do
                                 frmActStat.close_retry(ADStatus)
-                            Loop Until ErrorAction = 1
+                            Loop Until ErrorAction = ERROR_ACTION.EA_CLOSE
                         ElseIf temp = 1 Then
                             check_mon_PW = True
                             MVPassword.Visible = True
@@ -567,7 +567,7 @@ Partial Public Class MVMonitor
                                 ADStatus = MVStartup.send_command(1, "CHB Reset Total")
                                 If ADStatus = "Ok" Then Exit Do
                                 frmActStat.close_retry(ADStatus)
-                            Loop Until ErrorAction = 1
+                            Loop Until ErrorAction = ERROR_ACTION.EA_CLOSE
                         ElseIf temp = 1 Then
                             check_mon_PW = True
                             MVPassword.Visible = True
@@ -591,7 +591,7 @@ Partial Public Class MVMonitor
                                 ADStatus = MVStartup.send_command(1, "CHB Reset GTotal")
                                 If ADStatus = "Ok" Then Exit Do
                                 frmActStat.close_retry(ADStatus)
-                            Loop Until ErrorAction = 1
+                            Loop Until ErrorAction = ERROR_ACTION.EA_CLOSE
                         ElseIf temp = 1 Then
                             check_mon_PW = True
                             MVPassword.Visible = True

@@ -183,7 +183,7 @@ Partial Public Class MVMonitor
                 Else
                     frmActStat.close_retry(result)
                 End If
-            Loop Until ErrorAction = 1
+            Loop Until ErrorAction = ERROR_ACTION.EA_CLOSE
             ' The short interval makes the next timer tick come soon after the command.
             tmrMonTimer.Interval = 25
             tmrMonTimer.Enabled = True
@@ -210,7 +210,7 @@ Partial Public Class MVMonitor
                 Else
                     frmActStat.close_retry(result)
                 End If
-            Loop Until ErrorAction = 1
+            Loop Until ErrorAction = ERROR_ACTION.EA_CLOSE
             tmrMonTimer.Interval = 25
             tmrMonTimer.Enabled = True
         Else

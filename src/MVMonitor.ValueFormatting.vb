@@ -163,7 +163,7 @@ Partial Public Class MVMonitor
         txtDisp_3.Text = "------"
         'Communciation failed. close established communication. 
         frmActStat.close_retry("Error - Meter communication lost")
-        If ErrorAction = 2 Then
+        If ErrorAction = ERROR_ACTION.EA_RETRY Then
             tmrMonTimer.Enabled = True
         Else
             tmrMonTimer.Enabled = False

@@ -76,8 +76,8 @@ Public Class MVPassword
         If PW2Flag Then
             Try
                 ActiveData(num_temp + 1).ByteValue = BitConverter.GetBytes(CSng(txtPassword_2.Text))
-                ' The loop ends only when a send returns Ok or when ErrorAction is 1. ErrorAction
-                ' = 1 leaves the whole handler, and any later flagged blocks are skipped.
+                ' The loop ends only when a send returns Ok or when ErrorAction is EA_CLOSE, which
+                ' leaves the whole handler, and any later flagged blocks are skipped.
                 Do
                     If MVStartup.send_block_data(1, "PassWord2") = "Ok" Then
                         Exit Do
@@ -85,7 +85,7 @@ Public Class MVPassword
                     frmActStat.close_retry("Password has Failed to unlock")
                     MVConfig.txtConfigStatus.Text = "Password has FAILED to unlock"
                     txtPassword_2.Text = ""
-                    If ErrorAction = 1 Then
+                    If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                         Exit Sub
                     End If
                 Loop
@@ -98,7 +98,7 @@ Public Class MVPassword
                         frmActStat.close_retry("Password has Failed to reset")
                         MVConfig.txtConfigStatus.Text = "Password has FAILED to reset"
                         txtPassword_2.Text = ""
-                        If ErrorAction = 1 Then
+                        If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                             Exit Sub
                         End If
                     Loop
@@ -127,7 +127,7 @@ Public Class MVPassword
                     frmActStat.close_retry("Password has Failed to unlock")
                     MVConfig.txtConfigStatus.Text = "Password has FAILED to unlock"
                     txtPassword_3.Text = ""
-                    If ErrorAction = 1 Then
+                    If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                         Exit Sub
                     End If
                 Loop
@@ -140,7 +140,7 @@ Public Class MVPassword
                         frmActStat.close_retry("Password has Failed to reset")
                         MVConfig.txtConfigStatus.Text = "Password has FAILED to reset"
                         txtPassword_3.Text = ""
-                        If ErrorAction = 1 Then
+                        If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                             Exit Sub
                         End If
                     Loop
@@ -168,7 +168,7 @@ Public Class MVPassword
                     frmActStat.close_retry("Password has Failed to unlock")
                     MVConfig.txtConfigStatus.Text = "Password has FAILED to unlock"
                     txtPassword_Tot.Text = ""
-                    If ErrorAction = 1 Then
+                    If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                         Exit Sub
                     End If
                 Loop
@@ -181,7 +181,7 @@ Public Class MVPassword
                         frmActStat.close_retry("Password has Failed to reset")
                         MVConfig.txtConfigStatus.Text = "Password has FAILED to reset"
                         txtPassword_Tot.Text = ""
-                        If ErrorAction = 1 Then
+                        If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                             Exit Sub
                         End If
                     Loop
@@ -209,7 +209,7 @@ Public Class MVPassword
                     frmActStat.close_retry("Password has Failed to unlock")
                     MVConfig.txtConfigStatus.Text = "Password has FAILED to unlock"
                     txtPassword_GTot.Text = ""
-                    If ErrorAction = 1 Then
+                    If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                         Exit Sub
                     End If
                 Loop
@@ -222,7 +222,7 @@ Public Class MVPassword
                         frmActStat.close_retry("Password has Failed to reset")
                         MVConfig.txtConfigStatus.Text = "Password has FAILED to reset"
                         txtPassword_GTot.Text = ""
-                        If ErrorAction = 1 Then
+                        If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                             Exit Sub
                         End If
                     Loop
@@ -337,7 +337,7 @@ Public Class MVPassword
                 result = MVStartup.send_meter_all
                 If result = "Ok" Then Exit Do
                 frmActStat.close_retry(result)
-                If ErrorAction = 1 Then
+                If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                     current_value = False
                     Return current_value
                 End If
@@ -362,7 +362,7 @@ Public Class MVPassword
                     Exit Do
                 End If
                 frmActStat.close_retry(result)
-                If ErrorAction = 1 Then
+                If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                     current_value = False
                     Return current_value
                 End If
@@ -387,7 +387,7 @@ Public Class MVPassword
                     Exit Do
                 End If
                 frmActStat.close_retry(result)
-                If ErrorAction = 1 Then
+                If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                     current_value = False
                     Return current_value
                 End If
@@ -399,7 +399,7 @@ Public Class MVPassword
                     Exit Do
                 End If
                 frmActStat.close_retry(result)
-                If ErrorAction = 1 Then
+                If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                     current_value = False
                     Return current_value
                 End If
@@ -449,9 +449,9 @@ Public Class MVPassword
                 result = MVStartup.send_manual_data(1, target_str)
                 If result = "Ok" Then Exit Do
                 frmActStat.close_retry(result)
-            Loop Until ErrorAction = 1
+            Loop Until ErrorAction = ERROR_ACTION.EA_CLOSE
             ' A failed tare or reset still returns True, so the password is restored either way.
-            If ErrorAction = 1 Then
+            If ErrorAction = ERROR_ACTION.EA_CLOSE Then
                 current_value = True
                 Return current_value
             End If

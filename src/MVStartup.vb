@@ -212,7 +212,7 @@ Public Class MVStartup
         If LocChkMetType <> CHK_MTYPE.NOT_CONNECTED Then
             Dim LocBResult As String
             ' Repeats the full read until it returns "Ok", or until the choice made in close_retry
-            ' leaves ErrorAction at 1.
+            ' leaves ErrorAction at EA_CLOSE.
             Do
                 LocBResult = get_meter_all()
 
@@ -222,7 +222,7 @@ Public Class MVStartup
                     frmActStat.close_retry(LocBResult)
                 End If
 
-            Loop While ErrorAction <> 1
+            Loop While ErrorAction <> ERROR_ACTION.EA_CLOSE
 
             ' Also reached when the user gave up, so the last result decides whether to go on.
             If LocBResult <> "Ok" Then
@@ -387,7 +387,7 @@ Public Class MVStartup
                     txtStatus.Text = "Meter is not Connected"
                 End If
 
-            Loop While ErrorAction <> 1
+            Loop While ErrorAction <> ERROR_ACTION.EA_CLOSE
 
             If LocBResult <> "Ok" Then
                 Exit Sub

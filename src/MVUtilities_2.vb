@@ -2507,7 +2507,7 @@ Module MVUtilities_2
               Exit Do
             End If
             MVStatus.show_error(sReqString, 0)
-          Loop While ErrorAction <> 1
+          Loop While ErrorAction <> ERROR_ACTION.EA_CLOSE
 
           If sReqString <> "Ok" Then
             check_count_PW = "Comm error"
@@ -2632,7 +2632,7 @@ Module MVUtilities_2
               Exit Do
             End If
             frmActStat.close_retry(sReqString)
-          Loop While ErrorAction <> 1
+          Loop While ErrorAction <> ERROR_ACTION.EA_CLOSE
 
           If sReqString <> "Ok" Then
             WFSendCount = False                'indicate that we are NOT sending a count item
@@ -2654,7 +2654,7 @@ Module MVUtilities_2
                 Exit Do
               End If
               frmActStat.close_retry(sReqString)
-            Loop While ErrorAction <> 1
+            Loop While ErrorAction <> ERROR_ACTION.EA_CLOSE
 
             If sReqString <> "Ok" Then
               SerialSupport.SendOvrdFlag = SerialSupport.REC_STATUS.S_REC_NO_ERR       'enable RecTimeOut error
