@@ -225,7 +225,7 @@ Partial Public Class MVConfig
                 txtCH2AoutOutput_1.Enabled = True
                 txtCH2AoutOutput_2.Enabled = True
             End If
-            If Meter_Options(16) Then
+            If Meter_Options(METER_OP_AOUT_CH3) Then
                 txtCH3AoutDisp_1.Enabled = True
                 txtCH3AoutDisp_2.Enabled = True
                 txtCH3AoutOutput_1.Enabled = True
@@ -246,7 +246,7 @@ Partial Public Class MVConfig
             panAoutScale.Controls.Add(txtAoutOutput_2)
 
             ' In the panel layout only channel 1 is re-enabled; channel 2 and 3 fields stay
-            ' disabled whatever Meter_Options(8) and Meter_Options(16) hold.
+            ' disabled whatever Meter_Options(8) and Meter_Options(METER_OP_AOUT_CH3) hold.
             If Meter_Options(1) Then
                 txtAoutDisp_1.Enabled = True
                 txtAoutDisp_2.Enabled = True

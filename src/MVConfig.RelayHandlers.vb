@@ -557,7 +557,7 @@ Partial Public Class MVConfig
                     update_display_list(dataIndex)
                 End If
 
-                If Meter_Options(16) Then
+                If Meter_Options(METER_OP_AOUT_CH3) Then
                     str = "CH3 AoutSource"
                     dataIndex = get_dataframe_index(str)
                     val = ActiveData(dataIndex).ByteValue(0)

@@ -412,7 +412,7 @@ Partial Public Class MVConfig
                 End If
             End If
 
-            If Meter_Options(16) = True Then
+            If Meter_Options(METER_OP_AOUT_CH3) = True Then
 
                 cboCH3AoutSource.Enabled = True
 

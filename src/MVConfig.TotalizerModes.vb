@@ -97,7 +97,7 @@ Partial Public Class MVConfig
                     End Select
                     update_display_list(index)
                 End If
-                If Meter_Options(16) Then
+                If Meter_Options(METER_OP_AOUT_CH3) Then
                     index = get_dataframe_index("CH3 AoutSource")
                     Select Case ActiveData(index).ByteValue(0)
                         Case 20 To 21 'they use total=CH-S Total

@@ -1,9 +1,6 @@
 Partial Module MVUtilities
 
     Public Const METER_OP_AOUT_CH3 As Integer = 16
-    Public Const MAX_LABEL_LENGTH As Integer = 30
-    Public Const MAX_PV2_VI_SCALE As Integer = 34
-    Public Const WF_METER_IN_RESET As Integer = 100
 
     ' Relay, input and output panels, made by build_panels
     Public panRelay(7), panPreclose(7), panFailSafe(7), panRelayCntrl(7), panDOCntrl(7), panRelayStatus(7) As Panel

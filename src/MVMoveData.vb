@@ -1243,7 +1243,7 @@ Module MVMoveData
                     ' output 2 or 3 is fitted, output 1's heading is numbered.
                     If Meter_Options(1) Then
                         PrintChan = True
-                        If Meter_Options(8) Or Meter_Options(16) Then
+                        If Meter_Options(8) Or Meter_Options(METER_OP_AOUT_CH3) Then
                             PrintStr = PrintStr & vbCrLf & "Channel 1 Analog Output" & vbCrLf
                         Else
                             PrintStr = PrintStr & vbCrLf & "Analog Output" & vbCrLf
@@ -1260,7 +1260,7 @@ Module MVMoveData
                 ElseIf PrintList(index) = "KEY_AOUT_3" Then
                     PrintCHB = 7
 
-                    If Meter_Options(16) Then
+                    If Meter_Options(METER_OP_AOUT_CH3) Then
                         PrintChan = True
                         PrintStr = PrintStr & vbCrLf & "Channel 3 Analog Output" & vbCrLf
                     End If
@@ -1292,7 +1292,7 @@ Module MVMoveData
                                 ErrorFlag = True
                             ElseIf PrintCHB = 6 And Not Meter_Options(8) Then
                                 ErrorFlag = True
-                            ElseIf PrintCHB = 7 And Not Meter_Options(16) Then
+                            ElseIf PrintCHB = 7 And Not Meter_Options(METER_OP_AOUT_CH3) Then
                                 ErrorFlag = True
 
                             ElseIf ActiveTemplate(RegOffset).Name = "PV2DP" Then

@@ -55,7 +55,7 @@ Partial Module MVUtilities
                 ' or moved at the same place.
                 firstValue = {0, 24, 26, 25, 41, 42, 43, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 20, 21, 22, 23}
@@ -65,9 +65,9 @@ Partial Module MVUtilities
                 MeterUnitsIndex_B = {1, 1, 4, 4, 7, 7, 0}
             ElseIf (DispTotalMode And &H3) = 1 Then
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Ch A Total", "Ch A Grand Total", "Ch A Rate/Total", "Ch A Rate/GTotal", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
-                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 14, 15, METER_OP_AOUT_CH3, 1, 2, 3, 4}
+                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 14, 15, 16, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch A Total/Units", "Ch A GTotal/Units", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 52, 54, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 52, 54, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Channel A Total", "Channel A Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 2, 3, 20, 21, 22, 23}
@@ -76,16 +76,16 @@ Partial Module MVUtilities
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Ch B Total", "Ch B Grand Total", "Ch B Rate/Total", "Ch B Rate/GTotal", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 firstValue = {0, 24, 26, 25, 41, 42, 43, 44, 45, 46, 47, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch B Total/Units", "Ch B GTotal/Units", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 53, 55, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 53, 55, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Channel B Total", "Channel B Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 5, 6, 20, 21, 22, 23}
                 MeterUnitsIndex_B = {1, 1, 4, 4, 7, 7, 0}
             ElseIf (DispTotalMode And &H3) = 3 Then            'same list as single meter type (change back if 2ch meter different setup)
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Ch A Total", "Ch B Total", "Ch A Grand Total", "Ch B Grand Total", "Ch A Rate/Total", "Ch B Rate/Total", "Ch A Rate/GTotal", "Ch B Rate/GTotal", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
-                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 44, 14, 45, 15, 46, METER_OP_AOUT_CH3, 47, 1, 2, 3, 4}
+                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 44, 14, 45, 15, 46, 16, 47, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch A Total/Units", "Ch A GTotal/Units", "Ch B Total/Units", "Ch B GTotal/Units", "Ch A & B Total", "Total A, B, & Sum A+B", "Total Sum A+B", "Total Diff A-B", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 52, 54, 53, 55, 50, 51, 68, 69, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 52, 54, 53, 55, 50, 51, 68, 69, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Channel A Total", "Channel B Total", "Channel A Grand Total", "Channel B Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "Total Sum A+B", "Total Diff A-B", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 2, 5, 3, 6, 20, 21, 22, 23}
@@ -97,16 +97,16 @@ Partial Module MVUtilities
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 firstValue = {0, 24, 26, 25, 41, 42, 43, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch A Gross", "Ch A Net/Gross", "Ch B Gross", "Ch B Net/Gross", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 36, 37, 39, 40, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 36, 37, 39, 40, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 20, 21, 22, 23}
                 MeterUnitsIndex_B = {1, 1, 4, 4, 7, 7, 0}
             ElseIf (DispTotalMode And &H3) = 1 Then
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Ch A Total", "Ch A Grand Total", "Ch A Rate/Total", "Ch A Rate/GTotal", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
-                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 14, 15, METER_OP_AOUT_CH3, 1, 2, 3, 4}
+                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 14, 15, 16, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch A Total/Units", "Ch A GTotal/Units", "Ch B Gross", "Ch B Net/Gross", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 52, 54, 39, 40, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 52, 54, 39, 40, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Channel A Total", "Channel A Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 2, 3, 20, 21, 22, 23}
@@ -115,16 +115,16 @@ Partial Module MVUtilities
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Ch B Total", "Ch B Grand Total", "Ch B Rate/Total", "Ch B Rate/GTotal", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 firstValue = {0, 24, 26, 25, 41, 42, 43, 44, 45, 46, 47, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch B Total/Units", "Ch B GTotal/Units", "Ch A Gross", "Ch A Net/Gross", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 53, 55, 36, 37, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 53, 55, 36, 37, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Channel B Total", "Channel B Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 5, 6, 20, 21, 22, 23}
                 MeterUnitsIndex_B = {1, 1, 4, 4, 7, 7, 0}
             ElseIf (DispTotalMode And &H3) = 3 Then            'same list as single meter type (change back if 2ch meter different setup)
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Ch A Total", "Ch B Total", "Ch A Grand Total", "Ch B Grand Total", "Ch A Rate/Total", "Ch B Rate/Total", "Ch A Rate/GTotal", "Ch B Rate/GTotal", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
-                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 44, 14, 45, 15, 46, METER_OP_AOUT_CH3, 47, 1, 2, 3, 4}
+                firstValue = {0, 24, 26, 25, 41, 42, 43, 13, 44, 14, 45, 15, 46, 16, 47, 1, 2, 3, 4}
                 secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch A Total/Units", "Ch A GTotal/Units", "Ch B Total/Units", "Ch B GTotal/Units", "Ch A & B Total", "Total A, B, & Sum A+B", "Total Sum A+B", "Total Diff A-B", "Modbus"}
-                secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 52, 54, 53, 55, 50, 51, 68, 69, 18, 21, 23}
+                secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 52, 54, 53, 55, 50, 51, 68, 69, 18, 21, 23}
                 firstMonStr = {"Channel A", "Channel B", "Channel C", "Channel A Total", "Channel B Total", "Channel A Grand Total", "Channel B Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "Total Sum A+B", "Total Diff A-B", "None"}
                 MeterUnitsIndex_A = {1, 4, 7, 2, 5, 3, 6, 20, 21, 22, 23}
@@ -135,7 +135,7 @@ Partial Module MVUtilities
             firstStr = {"Amps", "Volts", "Power", "Amps & Volts", "Amps & Power", "Volts & Power", "Amps, Volts, & Power", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
             secondStr = {"Amps Max", "Amps Min", "Amps Max/Min", "Volts Max", "Volts Min", "Volts Max/Min", "Power Max", "Power Min", "Power Max/Min", "Amps & Units", "Volts & Units", "Power & Units", "Modbus"}
             firstValue = {0, 24, 26, 25, 41, 42, 43, 1, 2, 3, 4}
-            secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 18, 21, 23}
+            secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 18, 21, 23}
             firstMonStr = {"Amps", "Volts", "Power", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
             secondMonStr = {"Amps Max", "Amps Min", "Volts Max", "Volts Min", "Power Max", "Power Min", "None"}
             MeterUnitsIndex_A = {1, 4, 7, 20, 21, 22, 23}
@@ -144,7 +144,7 @@ Partial Module MVUtilities
             firstStr = {"Ch A", "Ch B", "Ch C", "Ch A & B", "Ch A & C", "Ch B & C", "Ch A, B, & C", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
             secondStr = {"Ch A Max", "Ch A Min", "Ch A Max/Min", "Ch B Max", "Ch B Min", "Ch B Max/Min", "Ch C Max", "Ch C Min", "Ch C Max/Min", "Ch A Rate/Units", "Ch B Rate/Units", "Ch C/Units", "Ch A Gross", "Ch A Net/Gross", "Ch B Gross", "Ch B Net/Gross", "Modbus"}
             firstValue = {0, 24, 26, 25, 41, 42, 43, 1, 2, 3, 4}
-            secondValue = {9, 10, 11, 27, 28, 29, MAX_LABEL_LENGTH, 31, 32, 33, MAX_PV2_VI_SCALE, 35, 36, 37, 39, 40, 18, 21, 23}
+            secondValue = {9, 10, 11, 27, 28, 29, 30, 31, 32, 33, 34, 35, 36, 37, 39, 40, 18, 21, 23}
             firstMonStr = {"Channel A", "Channel B", "Channel C", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
             secondMonStr = {"Channel A Max", "Channel A Min", "Channel B Max", "Channel B Min", "Channel C Max", "Channel C Min", "None"}
             MeterUnitsIndex_A = {1, 4, 7, 20, 21, 22, 23}
@@ -180,7 +180,7 @@ Partial Module MVUtilities
             If DispTotalMode = 1 Then
                 firstStr = {"Rate", "Total", "Grand Total", "Rate / Total", "Rate / Grand Total", "Batch Count", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"} 'revised relay names 6-15-18
                 secondStr = {"Rate & Preset", "Rate & Units", "Total & Units", "Grand Total & Units", "Max", "Min", "Max / Min", "Modbus"}
-                firstValue = {12, 13, 14, 15, METER_OP_AOUT_CH3, 17, 1, 2, 3, 4}
+                firstValue = {12, 13, 14, 15, 16, 17, 1, 2, 3, 4}
                 secondValue = {22, 33, 52, 54, 9, 10, 11, 18, 21, 23}
                 firstMonStr = {"Rate", "Total", "Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Max", "Min", "None"}
@@ -239,7 +239,7 @@ Partial Module MVUtilities
             ElseIf (DispTotalMode = 1) Then
                 firstStr = {"Rate", "Total", "Grand Total", "Rate / Total", "Rate / Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}           'revised relay names 6-15-18
                 secondStr = {"Rate & Units", "Total & Units", "Grand Total & Units", "Max", "Min", "Max / Min", "Modbus"}
-                firstValue = {12, 13, 14, 15, METER_OP_AOUT_CH3, 1, 2, 3, 4}
+                firstValue = {12, 13, 14, 15, 16, 1, 2, 3, 4}
                 secondValue = {33, 52, 54, 9, 10, 11, 18, 21, 23}
                 firstMonStr = {"Rate", "Total", "Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Max", "Min", "None"}
@@ -281,7 +281,7 @@ Partial Module MVUtilities
             If DispTotalMode = 1 And (Not MeterType_PV()) Then
                 firstStr = {"Rate", "Total", "Grand Total", "Rate / Total", "Rate / Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondStr = {"Rate & Units", "Total & Units", "Grand Total & Units", "Max", "Min", "Max / Min", "Modbus"}
-                firstValue = {12, 13, 14, 15, METER_OP_AOUT_CH3, 1, 2, 3, 4}
+                firstValue = {12, 13, 14, 15, 16, 1, 2, 3, 4}
                 secondValue = {33, 52, 54, 9, 10, 11, 18, 21, 23}
                 firstMonStr = {"Rate", "Total", "Grand Total", "Relay 1 SP", "Relay 2 SP", "Relay 3 SP", "Relay 4 SP"}
                 secondMonStr = {"Max", "Min", "None"}
@@ -429,38 +429,38 @@ Partial Module MVUtilities
                 ' firstStr, firstValue and firstList are matched by position. The same index
                 ' serves the source combo, AOutSrcXlate and AoutDPList.
                 firstStr = {"Ch A", "Ch B", "Ch C", "Ch A Max", "Ch A Min", "Ch B Max", "Ch B Min", "Ch A or B Max", "Ch A or B Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-                firstValue = {0, 14, 15, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
-                firstList = {6, 15, METER_OP_AOUT_CH3, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
+                firstValue = {0, 14, 15, 1, 2, 16, 17, 18, 19, 6, 7, 8, 9}
+                firstList = {6, 15, 16, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
 
             ElseIf (DispTotalMode And &H3) = 1 Then
                 firstStr = {"Ch A Rate", "Ch B Rate", "Ch C", "Ch A Total", "Ch A Grand Total", "Ch A Max", "Ch A Min", "Ch B Max", "Ch B Min", "Ch A or B Max", "Ch A or B Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-                firstValue = {0, 14, 15, 4, 5, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
-                firstList = {6, 15, METER_OP_AOUT_CH3, 7, 8, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
+                firstValue = {0, 14, 15, 4, 5, 1, 2, 16, 17, 18, 19, 6, 7, 8, 9}
+                firstList = {6, 15, 16, 7, 8, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
 
             ElseIf (DispTotalMode And &H3) = 2 Then
                 firstStr = {"Ch A Rate", "Ch B Rate", "Ch C", "Ch B Total", "Ch B Grand Total", "Ch A Max", "Ch A Min", "Ch B Max", "Ch B Min", "Ch A or B Max", "Ch A or B Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-                firstValue = {0, 14, 15, 20, 21, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
-                firstList = {6, 15, METER_OP_AOUT_CH3, 17, 18, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
+                firstValue = {0, 14, 15, 20, 21, 1, 2, 16, 17, 18, 19, 6, 7, 8, 9}
+                firstList = {6, 15, 16, 17, 18, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
 
             ElseIf (DispTotalMode And &H3) = 3 Then            'corrected setpoint total for ch B and added same list to single meter type
                 firstStr = {"Ch A Rate", "Ch B Rate", "Ch C", "Ch A Total", "Ch B Total", "Ch A Grand Total", "Ch B Grand Total", "Ch A Max", "Ch A Min", "Ch B Max", "Ch B Min", "Ch A or B Max", "Ch A or B Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-                firstValue = {0, 14, 15, 4, 20, 5, 21, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
-                firstList = {6, 15, METER_OP_AOUT_CH3, 7, 17, 8, 18, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
+                firstValue = {0, 14, 15, 4, 20, 5, 21, 1, 2, 16, 17, 18, 19, 6, 7, 8, 9}
+                firstList = {6, 15, 16, 7, 17, 8, 18, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
             End If
             secondStr = {"Modbus Value"}
             secondValue = {3}
         ElseIf MeterType_DUAL_HVI() Then
             firstStr = {"Amps", "Volts", "Power", "Amps Max", "Amps Min", "Volts Max", "Volts Min", "Amps or Volts Max", "Amps or Volts Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-            firstList = {6, 15, METER_OP_AOUT_CH3, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
+            firstList = {6, 15, 16, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
             secondStr = {"Modbus Value"}
-            firstValue = {0, 14, 15, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
+            firstValue = {0, 14, 15, 1, 2, 16, 17, 18, 19, 6, 7, 8, 9}
             secondValue = {3}
 
         ElseIf MeterType_DUAL() Then
             firstStr = {"Ch A", "Ch B", "Ch C", "Ch A Max", "Ch A Min", "Ch B Max", "Ch B Min", "Ch A or B Max", "Ch A or B Min", "Set Point 1", "Set Point 2", "Set Point 3", "Set Point 4"}
-            firstList = {6, 15, METER_OP_AOUT_CH3, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
+            firstList = {6, 15, 16, 6, 6, 15, 15, 6, 6, 19, 20, 21, 22}
             secondStr = {"Modbus Value"}
-            firstValue = {0, 14, 15, 1, 2, METER_OP_AOUT_CH3, 17, 18, 19, 6, 7, 8, 9}
+            firstValue = {0, 14, 15, 1, 2, 16, 17, 18, 19, 6, 7, 8, 9}
             secondValue = {3}
 
         ElseIf MeterType_PV() Then

@@ -123,7 +123,7 @@ Partial Module MVUtilities
             cboRelAssign(rel_idx).Tag = rel_idx
             cboRelAssign(rel_idx).Height = rela_cntrl_size * vert_multi
             cboRelAssign(rel_idx).Width = 130 * horz_multi
-            cboRelAssign(rel_idx).Location = New Point(left * horz_multi, (top + METER_OP_AOUT_CH3) * vert_multi)
+            cboRelAssign(rel_idx).Location = New Point(left * horz_multi, (top + 16) * vert_multi)
             AddHandler cboRelAssign(rel_idx).SelectedIndexChanged, AddressOf MVConfig.srv_relay_Assign
             AddHandler cboRelAssign(rel_idx).KeyPress, AddressOf MVConfig.srv_relay_Assign_kp
 
@@ -225,7 +225,7 @@ Partial Module MVUtilities
             cboRelAction(rel_idx).Tag = rel_idx
             cboRelAction(rel_idx).Height = rela_cntrl_size * vert_multi
             cboRelAction(rel_idx).Width = 130 * horz_multi
-            cboRelAction(rel_idx).Location = New Point(left * horz_multi, (top + METER_OP_AOUT_CH3) * vert_multi)
+            cboRelAction(rel_idx).Location = New Point(left * horz_multi, (top + 16) * vert_multi)
             AddHandler cboRelAction(rel_idx).SelectedIndexChanged, AddressOf MVConfig.srv_relay_Action
             AddHandler cboRelAction(rel_idx).KeyPress, AddressOf MVConfig.srv_relay_Action_kp
 
@@ -259,7 +259,7 @@ Partial Module MVUtilities
             txtSetPoint(rel_idx).Tag = rel_idx
             txtSetPoint(rel_idx).Height = rela_cntrl_size * vert_multi
             txtSetPoint(rel_idx).Width = 60 * horz_multi
-            txtSetPoint(rel_idx).Location = New Point(left * horz_multi, (top + METER_OP_AOUT_CH3) * vert_multi)
+            txtSetPoint(rel_idx).Location = New Point(left * horz_multi, (top + 16) * vert_multi)
             AddHandler txtSetPoint(rel_idx).KeyPress, AddressOf MVConfig.srv_relay_SetPoint_kp
             AddHandler txtSetPoint(rel_idx).Leave, AddressOf MVConfig.srv_relay_SetPoint_lv
             panRelay(rel_idx).Controls.Add(txtSetPoint(rel_idx))
@@ -281,7 +281,7 @@ Partial Module MVUtilities
             txtResetPoint(rel_idx).Tag = rel_idx
             txtResetPoint(rel_idx).Height = rela_cntrl_size * vert_multi
             txtResetPoint(rel_idx).Width = 60 * horz_multi
-            txtResetPoint(rel_idx).Location = New Point((left + 72) * horz_multi, (top + METER_OP_AOUT_CH3) * vert_multi)
+            txtResetPoint(rel_idx).Location = New Point((left + 72) * horz_multi, (top + 16) * vert_multi)
             AddHandler txtResetPoint(rel_idx).KeyPress, AddressOf MVConfig.srv_relay_ResetPoint_kp
             AddHandler txtResetPoint(rel_idx).Leave, AddressOf MVConfig.srv_relay_ResetPoint_lv
             panRelay(rel_idx).Controls.Add(txtResetPoint(rel_idx))
@@ -305,7 +305,7 @@ Partial Module MVUtilities
             txtSample(rel_idx).Tag = rel_idx
             txtSample(rel_idx).Height = rela_cntrl_size * vert_multi
             txtSample(rel_idx).Width = 95 * horz_multi
-            txtSample(rel_idx).Location = New Point(left * horz_multi, (top + METER_OP_AOUT_CH3) * vert_multi)
+            txtSample(rel_idx).Location = New Point(left * horz_multi, (top + 16) * vert_multi)
             AddHandler txtSample(rel_idx).KeyPress, AddressOf MVConfig.srv_relay_Sample_kp
             AddHandler txtSample(rel_idx).Leave, AddressOf MVConfig.srv_relay_Sample_lv
             panRelay(rel_idx).Controls.Add(txtSample(rel_idx))
@@ -317,7 +317,7 @@ Partial Module MVUtilities
             lblRelays(ctl_idx).Tag = rel_idx
             lblRelays(ctl_idx).Height = rela_cntrl_size * vert_multi
             lblRelays(ctl_idx).Width = 48 * horz_multi
-            lblRelays(ctl_idx).Location = New Point((left + WF_METER_IN_RESET) * horz_multi, (top + METER_OP_AOUT_CH3 + 5) * vert_multi)
+            lblRelays(ctl_idx).Location = New Point((left + 100) * horz_multi, (top + 16 + 5) * vert_multi)
             panRelay(rel_idx).Controls.Add(lblRelays(ctl_idx))
 
             'ON DELAY
@@ -342,7 +342,7 @@ Partial Module MVUtilities
             panRelay(rel_idx).Controls.Add(lblRelays(ctl_idx))
 
             'ON DELAY Value
-            top = top + METER_OP_AOUT_CH3
+            top = top + 16
             txtOnDelay(rel_idx) = New TextBox
             txtOnDelay(rel_idx).Text = "None"
             txtOnDelay(rel_idx).Tag = rel_idx
@@ -384,7 +384,7 @@ Partial Module MVUtilities
             panFailSafe(rel_idx).Height = 33 * vert_multi
             panFailSafe(rel_idx).Width = 130 * horz_multi
             panFailSafe(rel_idx).BorderStyle = BorderStyle.FixedSingle
-            panFailSafe(rel_idx).Location = New Point(left * horz_multi, (top + METER_OP_AOUT_CH3) * vert_multi)
+            panFailSafe(rel_idx).Location = New Point(left * horz_multi, (top + 16) * vert_multi)
             panFailSafe(rel_idx).SendToBack()
             panRelay(rel_idx).Controls.Add(panFailSafe(rel_idx))
 
@@ -429,7 +429,7 @@ Partial Module MVUtilities
             cboInBreak(rel_idx).Tag = rel_idx
             cboInBreak(rel_idx).Height = rela_cntrl_size * vert_multi
             cboInBreak(rel_idx).Width = 130 * horz_multi
-            cboInBreak(rel_idx).Location = New Point(left * horz_multi, (top + METER_OP_AOUT_CH3) * vert_multi)
+            cboInBreak(rel_idx).Location = New Point(left * horz_multi, (top + 16) * vert_multi)
             AddHandler cboInBreak(rel_idx).SelectedIndexChanged, AddressOf MVConfig.srv_relay_InBreak
             AddHandler cboInBreak(rel_idx).KeyPress, AddressOf MVConfig.srv_relay_InBreak_kp
             panRelay(rel_idx).Controls.Add(cboInBreak(rel_idx))
@@ -449,7 +449,7 @@ Partial Module MVUtilities
             lblRelayCntrl(rel_idx).Text = "R " & rel_idx + 1
             lblRelayCntrl(rel_idx).Tag = rel_idx
             lblRelayCntrl(rel_idx).Height = 15
-            lblRelayCntrl(rel_idx).Width = MAX_LABEL_LENGTH
+            lblRelayCntrl(rel_idx).Width = 30
             lblRelayCntrl(rel_idx).BorderStyle = BorderStyle.FixedSingle
             lblRelayCntrl(rel_idx).Enabled = False
             lblRelayCntrl(rel_idx).Location = New Point(15, (25 * rel_idx) + cntrl_top)
@@ -463,7 +463,7 @@ Partial Module MVUtilities
             End If
             panRelayCntrl(rel_idx).Tag = rel_idx
             panRelayCntrl(rel_idx).Height = 15
-            panRelayCntrl(rel_idx).Width = MAX_LABEL_LENGTH
+            panRelayCntrl(rel_idx).Width = 30
             panRelayCntrl(rel_idx).Location = New Point(50, (25 * rel_idx) + cntrl_top)
             MVConfig.panManRelays.Controls.Add(panRelayCntrl(rel_idx))
 
@@ -495,7 +495,7 @@ Partial Module MVUtilities
             lblDOCntrl(rel_idx).Width = 35
             lblDOCntrl(rel_idx).BorderStyle = BorderStyle.FixedSingle
             lblDOCntrl(rel_idx).Enabled = False
-            lblDOCntrl(rel_idx).Location = New Point(WF_METER_IN_RESET, (25 * rel_idx) + cntrl_top)
+            lblDOCntrl(rel_idx).Location = New Point(100, (25 * rel_idx) + cntrl_top)
             MVConfig.panManRelays.Controls.Add(lblDOCntrl(rel_idx))
 
             panDOCntrl(rel_idx) = New Panel
@@ -504,7 +504,7 @@ Partial Module MVUtilities
             End If
             panDOCntrl(rel_idx).Tag = rel_idx
             panDOCntrl(rel_idx).Height = 15
-            panDOCntrl(rel_idx).Width = MAX_LABEL_LENGTH
+            panDOCntrl(rel_idx).Width = 30
             panDOCntrl(rel_idx).Location = New Point(140, (25 * rel_idx) + cntrl_top)
             MVConfig.panManRelays.Controls.Add(panDOCntrl(rel_idx))
 
@@ -513,7 +513,7 @@ Partial Module MVUtilities
             radDOOnOff(rel_idx).Tag = rel_idx
             radDOOnOff(rel_idx).AutoCheck = False
             radDOOnOff(rel_idx).Height = 15
-            radDOOnOff(rel_idx).Width = MAX_LABEL_LENGTH
+            radDOOnOff(rel_idx).Width = 30
             radDOOnOff(rel_idx).Location = New Point(5, 1)
             AddHandler radDOOnOff(rel_idx).Click, AddressOf MVConfig.srv_man_DigOut_event
             panDOCntrl(rel_idx).Controls.Add(radDOOnOff(rel_idx))
@@ -530,7 +530,7 @@ Partial Module MVUtilities
             lblFKey(rel_idx).Text = "Function Key " & rel_idx + 1
             lblFKey(rel_idx).Tag = rel_idx
             lblFKey(rel_idx).Height = 15
-            lblFKey(rel_idx).Width = WF_METER_IN_RESET
+            lblFKey(rel_idx).Width = 100
             ' The function key rows are 41 pixels apart. Each combo sits 15 pixels below its
             ' label, for example label 4 at 138 and combo 4 at 153.
             lblFKey(rel_idx).Location = New Point(10, (41 * rel_idx) + rela_top)
@@ -568,7 +568,7 @@ Partial Module MVUtilities
             lblDigIn(rel_idx).Text = "Digital In " & rel_idx + 1
             lblDigIn(rel_idx).Tag = rel_idx
             lblDigIn(rel_idx).Height = 15
-            lblDigIn(rel_idx).Width = WF_METER_IN_RESET
+            lblDigIn(rel_idx).Width = 100
             lblDigIn(rel_idx).Location = New Point(11, (41 * rel_idx) + rela_top)
             MVConfig.panDigIn.Controls.Add(lblDigIn(rel_idx))
 
@@ -601,7 +601,7 @@ Partial Module MVUtilities
             lblDigOut(rel_idx).Text = "Digital Out " & rel_idx + 1
             lblDigOut(rel_idx).Tag = rel_idx
             lblDigOut(rel_idx).Height = 15
-            lblDigOut(rel_idx).Width = WF_METER_IN_RESET
+            lblDigOut(rel_idx).Width = 100
             lblDigOut(rel_idx).Location = New Point(11, (41 * rel_idx) + rela_top)
             MVConfig.panDigOut.Controls.Add(lblDigOut(rel_idx))
 

@@ -483,7 +483,7 @@ Public Class SerialSupport
             Case 422, 426, 430
                 Return Not Meter_Options(8)
             Case 423, 432, 436
-                Return Not Meter_Options(16)
+                Return Not Meter_Options(METER_OP_AOUT_CH3)
             Case 201
                 If (RegMapRev And 23) = 0 Then
                     BlockStartReg = 152

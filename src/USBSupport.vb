@@ -504,7 +504,7 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
                         End If
                     End If
                     If (SerialSupport.BlockStartReg = 423) Or (SerialSupport.BlockStartReg = 432) Or (SerialSupport.BlockStartReg = 436) Then
-                        If Not (Meter_Options(16)) Then
+                        If Not (Meter_Options(METER_OP_AOUT_CH3)) Then
                             SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_BUILD_SKIP
                             Continue Do
                         End If
@@ -617,7 +617,7 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
                         End If
                     End If
                     If (SerialSupport.BlockStartReg = 423) Or (SerialSupport.BlockStartReg = 432) Or (SerialSupport.BlockStartReg = 436) Then
-                        If Not (Meter_Options(16)) Then
+                        If Not (Meter_Options(METER_OP_AOUT_CH3)) Then
                             SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_BUILD_SKIP
                             Continue Do
                         End If

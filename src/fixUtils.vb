@@ -188,7 +188,7 @@ Partial Module fixUtil
 
         End If
 
-        If Meter_Options(16) = False Then
+        If Meter_Options(METER_OP_AOUT_CH3) = False Then
             dataS = 0
             dataF = 0.0
             tstStr = "CH3 AoutDisplay_1"
@@ -870,7 +870,7 @@ Partial Module fixUtil
             End If
         End If
 
-        If Meter_Options(16) Then
+        If Meter_Options(METER_OP_AOUT_CH3) Then
             If dataIndexF = get_dataframe_index("CH3 AoutOutput_1") Then
                 If MVConfig.txtCH3AoutOutput_2.Text = blankStr Then
                     blankStr = LastCH1AoutO1
@@ -1387,7 +1387,7 @@ Partial Module fixUtil
 
         End If
 
-        If Meter_Options(16) Then
+        If Meter_Options(METER_OP_AOUT_CH3) Then
             tstAssign1 = AoutDPList(MVConfig.cboCH3AoutSource.SelectedIndex)
             If tstAssign1 >= 19 And tstAssign1 <= 26 Then
                 tstAssign1 = RelayDPList(tstAssign1 - 19)(cboRelAssign(tstAssign1 - 19).SelectedIndex)
