@@ -87,9 +87,6 @@ Module USBSupport
     Public Const USB_CTRL_TYPE_INDEX As Integer = 0
     Public Const USB_RESP_STAT_INDEX As Integer = 2
     Public Const USB_METER_ADDR_INDEX As Integer = 34
-    ''' <summary>
-    ''' Also the limit for the status byte at index 2: values of 32 and up are errors.
-    ''' </summary>
     Public Const USB_PAC_COUNT_INDEX As Integer = 32
     Public Const USB_DATA_START_INDEX As Integer = 35
     Public Const USB_NO_BUILD_ONLY As Integer = 0
@@ -247,14 +244,14 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
                     MVStatus.show_error("USB MAComm read error" & ex2.ToString, 0)
                     ' 128 is at or above 32, so the status check below turns a read failure into a
                     ' response error.
-                    USBDataBuf(USB_RESP_STAT_INDEX) = FILE_ATTRIBUTE_NORMAL
+                    USBDataBuf(USB_RESP_STAT_INDEX) = &H80
                 End Try
 
 
                 ' Status 0 means the meter has not answered yet, so nothing happens and the next
                 ' tick reads again. Values from 32 up are errors, and 1 to 31 mean packets follow.
                 If USBDataBuf(USB_RESP_STAT_INDEX) <> 0 Then
-                    If USBDataBuf(USB_RESP_STAT_INDEX) >= USB_PAC_COUNT_INDEX Then
+                    If USBDataBuf(USB_RESP_STAT_INDEX) >= 32 Then
                         '  response error
                         SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR
                         SerialSupport.CommError = SerialSupport.CommError Or 8
@@ -262,7 +259,7 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
                         Exit Sub
                     End If
 
-                    If (USBDataBuf(USB_RESP_STAT_INDEX) < USB_PAC_COUNT_INDEX) Then
+                    If (USBDataBuf(USB_RESP_STAT_INDEX) < 32) Then
                         ' Bytes 32 to 34 must exist before the count and address are read.
                         If USBDataBuf.Length < USB_DATA_START_INDEX Then
                             SerialSupport.SendStatus = SerialSupport.SEND_STATUS.SS_COMM_ERROR
@@ -347,7 +344,7 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
 
         ' Checks the packet index against USBStartRegList and makes sure the two bytes of an error
         ' packet lie inside the buffer before any byte is read.
-        If locPacIndex < 0 OrElse locPacIndex >= USBStartRegList.Length OrElse Not USB_rec_fits(USB_RESP_STAT_INDEX) Then
+        If locPacIndex < 0 OrElse locPacIndex >= USBStartRegList.Length OrElse Not USB_rec_fits(2) Then
             Exit Function
         End If
 
@@ -357,23 +354,23 @@ FILE_FLAG_NO_BUFFERING Or FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
         ' DataIn(0) holds the meter address, and packet bytes are copied in from DataIn(1) on.
         SerialSupport.DataIn(0) = USBRecMeterAddr                ' first write the address because load_return_data expects it
 
-        ' Only the &H80 value of this constant matters here. A status with that bit set is an
-        ' error packet of two bytes, status and code, and the walk moves on to the next packet.
-        If (LocalStatus And FILE_ATTRIBUTE_NORMAL) Then                   ' if the response code indicates error, continue with next data point
-            For LocalI = 0 To (USB_RESP_STAT_INDEX - 1)
+        ' A status with bit &H80 set is an error packet of two bytes, status and code, and the walk
+        ' moves on to the next packet.
+        If (LocalStatus And &H80) Then                   ' if the response code indicates error, continue with next data point
+            For LocalI = 0 To 1
                 SerialSupport.DataIn(LocalI + 1) = USBDataBuf(USBRecIndex + LocalI)
             Next LocalI                                                       ' place the data in DataIn so that place_rec_data gets triggered
-            write_com_log(SerialSupport.DataIn, USBStartRegList(locPacIndex), "Rec  ", USB_RESP_STAT_INDEX + 1)
+            write_com_log(SerialSupport.DataIn, USBStartRegList(locPacIndex), "Rec  ", 3)
             SerialSupport.LastSendStatus = SerialSupport.SendStatus
             ' Marks this reply as holding an error packet. USB_send_rec checks this after the loop
             ' and either lets the request be written again or reports error 16.
             SerialSupport.USBSaveStatus = SerialSupport.SEND_STATUS.RS_RETURN_MODBUS_ERR
-            USB_rec_data = USB_RESP_STAT_INDEX
+            USB_rec_data = 2
         Else
             ' The second byte is a data byte count, and two is added for the status and count
             ' bytes. For example, status 3 with count 8 uses 10 bytes, and the caller then moves
             ' USBRecIndex on by 10.
-            LocalRespCode = CInt(USBDataBuf(USBRecIndex + 1)) + USB_RESP_STAT_INDEX
+            LocalRespCode = CInt(USBDataBuf(USBRecIndex + 1)) + 2
             ' A read reply is taken only while waiting for a response, and an acknowledgement only
             ' while waiting for one. Any other packet returns 0, and the caller stops with a comm
             ' error.
