@@ -36,10 +36,9 @@ Partial Public Class MVConfig
     End Sub
 
     Private Sub txtBRGTCountDownStart_Leave(sender As Object, e As EventArgs) Handles txtBRGTCountDownStart.Leave
-        Dim intTemp, index As Integer
+        Dim index As Integer
 
-        intTemp = fixUtil.fix_DP(txtBRGTCountDownStart, "GTCountDownStart")
-        index = intTemp
+        index = fixUtil.fix_DP(txtBRGTCountDownStart, "GTCountDownStart")
         ' Caret goes where fix_DP says, with nothing selected.
         txtBRGTCountDownStart.Select(index, 0)
         SendCountUpDnTO = 2     'reset to default value

@@ -121,8 +121,7 @@ Partial Public Class MVConfig
         ' fix_DP returns a caret position, and the selection collapses there when the box loses
         ' focus.
         Dim temp As Integer = fix_DP(txtRelPrec(Relay), ActiveTemplate(dataIndex).Name)
-        Dim value As Integer = temp
-        txtRelPrec(Relay).Select(value, 0)
+        txtRelPrec(Relay).Select(temp, 0)
 
         If MVMonitor.PrecloseIndex = dataIndex Then
             MVMonitor.txtMonPreCls.Text = ActiveData(dataIndex).StrValue
@@ -192,8 +191,7 @@ Partial Public Class MVConfig
         dataIndex += (Relay * 6)
 
         Dim temp As Integer = fix_DP(txtSample(Relay), ActiveTemplate(dataIndex).Name)
-        Dim value As Integer = temp
-        txtSample(Relay).Select(value, 0)
+        txtSample(Relay).Select(temp, 0)
 
     End Sub
 
@@ -227,8 +225,7 @@ Partial Public Class MVConfig
         Relay = CType(CType(sender, TextBox).Tag, Integer)
         dataIndex += (Relay * 6)
         temp = fix_DP(txtSetPoint(Relay), ActiveTemplate(dataIndex).Name)
-        Dim value As Integer = temp
-        txtSetPoint(Relay).Select(value, 0)
+        txtSetPoint(Relay).Select(temp, 0)
         If dataIndex = MVMonitor.PresetIndex Then
             MVMonitor.txtMonPreset.Text = ActiveData(dataIndex).StrValue
         End If
@@ -256,8 +253,7 @@ Partial Public Class MVConfig
         Relay = CType(CType(sender, TextBox).Tag, Integer)
         dataIndex += (Relay * 6)
         Dim temp As Integer = fix_DP(txtResetPoint(Relay), ActiveTemplate(dataIndex).Name)
-        Dim value As Integer = temp
-        txtResetPoint(Relay).Select(value, 0)
+        txtResetPoint(Relay).Select(temp, 0)
     End Sub
 
     Sub srv_relay_OnDelay_kp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -283,8 +279,7 @@ Partial Public Class MVConfig
         dataIndex += (Relay * 6)
 
         Dim temp As Integer = fix_DP(txtOnDelay(Relay), ActiveTemplate(dataIndex).Name)
-        Dim value As Integer = temp
-        txtOnDelay(Relay).Select(value, 0)
+        txtOnDelay(Relay).Select(temp, 0)
     End Sub
 
     Sub srv_relay_OffDelay_kp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -310,8 +305,7 @@ Partial Public Class MVConfig
         dataIndex += (Relay * 6)
 
         Dim temp As Integer = fix_DP(txtOffDelay(Relay), ActiveTemplate(dataIndex).Name)
-        Dim value As Integer = temp
-        txtOffDelay(Relay).Select(value, 0)
+        txtOffDelay(Relay).Select(temp, 0)
     End Sub
 
     Sub srv_relay_FSOn(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -649,7 +649,7 @@ Public Class MVCustomMon
         diagLoadCustom.FileName = txtCustomFileName.Text
 
         If (diagLoadCustom.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
-            MVStartupState.LastCustFileName = CStr(diagLoadCustom.FileName)
+            MVStartupState.LastCustFileName = diagLoadCustom.FileName
             txtCustomFileName.Text = System.IO.Path.GetFileName(diagLoadCustom.FileName)
 
             FileOpen(5, diagLoadCustom.FileName, OpenMode.Binary)
@@ -710,7 +710,7 @@ Public Class MVCustomMon
 
         If (diagSaveCustom.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
             CustomName = System.IO.Path.GetFileName(diagSaveCustom.FileName)
-            MVStartupState.LastCustFileName = CStr(diagSaveCustom.FileName)
+            MVStartupState.LastCustFileName = diagSaveCustom.FileName
             txtCustomFileName.Text = CustomName
             ' Recording the meter type mask lets the load handler refuse files made for another
             ' meter type.

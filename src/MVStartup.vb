@@ -1059,7 +1059,7 @@ Public Class MVStartup
             ' The bound is the last index, so the buffer is one byte longer than the stream and
             ' that final byte stays 0. The lengths below include it.
             Dim fontdata(CInt(fontStream.Length)) As Byte
-            fontStream.Read(fontdata, 0, Int(CInt(fontStream.Length)))
+            fontStream.Read(fontdata, 0, CInt(fontStream.Length))
 
 
             Dim fontPointer As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(GetType(System.Byte)) * fontdata.Length)
