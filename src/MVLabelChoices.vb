@@ -773,12 +773,12 @@ Module MVLabelChoices
     ''' </summary>
     Public Sub set_relay_frames(ByVal locI As Integer)
         Dim Chan As Integer, index As Byte
-        Dim ddata As String, punch As Int16, action As Integer
-        Dim reset_on As Boolean
+        Dim ddata As String, modeWord As Int16, action As Integer
+        Dim savedNoControlFix As Boolean
 
         ' The prior NoControlFix value is put back at the end rather than cleared, so a caller
         ' that had already set it keeps it.
-        reset_on = NoControlFix
+        savedNoControlFix = NoControlFix
         NoControlFix = True
         'determing ch being refeshed
         Chan = CByte(Mid$(ActiveTemplate(locI).Name, 8, 1)) - 1
@@ -793,20 +793,20 @@ Module MVLabelChoices
                     ' for radPCOn and bit 7 for the fail-safe radio. For &HC9 that gives
                     ' assignment 1, action 1, with both PC-on and fail-safe set. Byte 0 is the low
                     ' byte on the little-endian machines .NET Framework runs on.
-                    punch = BitConverter.ToInt16(ActiveData(locI).ByteValue, 0)
+                    modeWord = BitConverter.ToInt16(ActiveData(locI).ByteValue, 0)
 
                     'assign source
                     set_relay_source_list(Chan)
                     ' The source list for this relay is rebuilt just above, before the assignment
                     ' is mapped onto its index.
-                    index = map_relay_assign_to_cbo_index(punch And &H7)
+                    index = map_relay_assign_to_cbo_index(modeWord And &H7)
                     set_cbo_index(cboRelAssign(Chan), index)
-                    If punch And &H40 Then
+                    If modeWord And &H40 Then
                         radPCOn(Chan).Checked = True
                     Else
                         radPCOn(Chan).Checked = False
                     End If
-                    action = (punch >> 3) And &H7
+                    action = (modeWord >> 3) And &H7
                     'S5000 for some reason has action values of 1 higher in fstruct for reset delay & alarms & max&min, not sure why
                     If action = 7 Then action = 6
                     'if optional reset delay is not on then subtract 1 from action
@@ -820,7 +820,7 @@ Module MVLabelChoices
                     fix_action_list(locI, Chan)
                     fix_relay_break(locI)
                     'set state
-                    If (punch And &H80) Then
+                    If (modeWord And &H80) Then
                         radFSOn(Chan).Checked = True
                     Else
                         radFSOff(Chan).Checked = True
@@ -848,7 +848,7 @@ Module MVLabelChoices
                     txtSample(Chan).Text = ddata
             End Select
         End If
-        NoControlFix = reset_on
+        NoControlFix = savedNoControlFix
     End Sub
 
 
@@ -879,7 +879,7 @@ Module MVLabelChoices
     ''' then moves that combo to its last item so data and display agree.
     ''' </summary>
     Public Sub fix_FkeyDIOs(ByVal locChan As Byte)
-        Dim DataIndex As Integer, chan_index As Integer, temppunch As Byte, tmp_str As String
+        Dim DataIndex As Integer, chan_index As Integer, funcCode As Byte, tmp_str As String
         Dim is_invalidDIO As Boolean
 
         tmp_str = "Array F1"
@@ -888,16 +888,16 @@ Module MVLabelChoices
         ' starting at "Array F1". chan_index below 4 is a key; from 4 on it is an input.
         For chan_index = 0 To 4 + DigIOCount - 1
             is_invalidDIO = False
-            temppunch = ActiveData(DataIndex).ByteValue(0)
+            funcCode = ActiveData(DataIndex).ByteValue(0)
             ' &H8 and &H9 are the Reset Total and Reset GTotal key codes. On a dual meter, a
             ' locChan other than 1 or 2 clears nothing.
-            If Not MeterType_DUAL() And (temppunch = &H8 Or temppunch = &H9 Or temppunch = If(IntSfwrRev >= 4500, &H30, &H2C)) Then
+            If Not MeterType_DUAL() And (funcCode = &H8 Or funcCode = &H9 Or funcCode = If(IntSfwrRev >= 4500, &H30, &H2C)) Then
                 is_invalidDIO = True
-            ElseIf MeterType_DUAL() And locChan = &H1 And (temppunch = &H30 Or temppunch = &H31 Or _
-                    temppunch = &H34 Or temppunch = &H35) Then
+            ElseIf MeterType_DUAL() And locChan = &H1 And (funcCode = &H30 Or funcCode = &H31 Or _
+                    funcCode = &H34 Or funcCode = &H35) Then
                 is_invalidDIO = True
-            ElseIf MeterType_DUAL() And locChan = &H2 And (temppunch = &H32 Or temppunch = &H33 Or _
-                    temppunch = &H34 Or temppunch = &H35) Then
+            ElseIf MeterType_DUAL() And locChan = &H2 And (funcCode = &H32 Or funcCode = &H33 Or _
+                    funcCode = &H34 Or funcCode = &H35) Then
                 is_invalidDIO = True
             End If
 
@@ -918,14 +918,14 @@ Module MVLabelChoices
         DataIndex = get_dataframe_index(tmp_str)
         For chan_index = 0 To DigIOCount - 1
             is_invalidDIO = False
-            temppunch = ActiveData(DataIndex).ByteValue(0)
+            funcCode = ActiveData(DataIndex).ByteValue(0)
             ' In the output code set, &H4 and &H5 are Reset Total and Reset GTotal, &H21 and &H22
             ' the channel A pair, and &H23 and &H24 the channel B pair.
-            If Not MeterType_DUAL() And (temppunch = &H4 Or temppunch = &H5) Then
+            If Not MeterType_DUAL() And (funcCode = &H4 Or funcCode = &H5) Then
                 is_invalidDIO = True
-            ElseIf MeterType_DUAL() And locChan = &H1 And (temppunch = &H21 Or temppunch = &H22) Then
+            ElseIf MeterType_DUAL() And locChan = &H1 And (funcCode = &H21 Or funcCode = &H22) Then
                 is_invalidDIO = True
-            ElseIf MeterType_DUAL() And locChan = &H2 And (temppunch = &H23 Or temppunch = &H24) Then
+            ElseIf MeterType_DUAL() And locChan = &H2 And (funcCode = &H23 Or funcCode = &H24) Then
                 is_invalidDIO = True
             End If
 
@@ -946,15 +946,15 @@ Module MVLabelChoices
     ''' instead.
     ''' </summary>
     Public Sub set_userDigIn_frames(ByVal locI As Integer)
-        Dim DigI As Integer, temppunch As Byte, index As Integer
+        Dim DigI As Integer, funcCode As Byte, index As Integer
 
         DigI = CByte(Mid$(ActiveTemplate(locI).Name, 8, 1)) - 1
         If DigI < DigIOCount Then
-            temppunch = ActiveData(locI).ByteValue(0)
+            funcCode = ActiveData(locI).ByteValue(0)
             ' Same search as for the function keys. DigIMBXlate ends with the same third list, so
             ' an unmatched code lands on Disable.
             For index = 0 To DigIMBXlate.Length - 1
-                If temppunch = DigIMBXlate(index) Then Exit For
+                If funcCode = DigIMBXlate(index) Then Exit For
             Next
             'set to last index before wild cards if ddata was not found
             If index = DigIMBXlate.Length Then index -= 1
@@ -974,15 +974,15 @@ Module MVLabelChoices
     ''' Same handling as the digital inputs, using the output table DigOMBXlate.
     ''' </summary>
     Public Sub set_userDigOut_frames(ByVal locI As Integer)
-        Dim DigO As Integer, temppunch As Byte, index As Integer
+        Dim DigO As Integer, funcCode As Byte, index As Integer
 
         DigO = CByte(Mid$(ActiveTemplate(locI).Name, 8, 1)) - 1
         If DigO < DigIOCount Then
-            temppunch = ActiveData(locI).ByteValue(0)
+            funcCode = ActiveData(locI).ByteValue(0)
             ' In each branch of the output section of init_Func_DIO_arrays, the last entry is 0
             ' paired with "Disable". An unmatched code lands there.
             For index = 0 To DigOMBXlate.Length - 1
-                If temppunch = DigOMBXlate(index) Then Exit For
+                If funcCode = DigOMBXlate(index) Then Exit For
             Next
             'set to last index before wild cards if ddata was not found
             If index = DigOMBXlate.Length Then index -= 1
