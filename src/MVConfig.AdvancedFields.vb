@@ -71,7 +71,7 @@ Partial Public Class MVConfig
         If cboFunction.SelectedIndex <> 0 Then
             ' The result of RHT_calc is not checked here, so the function code is stored even if
             ' the recalculation fails.
-            RHT_calc(chkInchCm.Checked) 'FB51875
+            RHT_calc(chkInchCm.Checked)
             ' This only warns. The selection and the stored code stay as chosen.
             If (cboFunction.SelectedIndex = FuncRHTIndex) AndAlso (CSng(txtDiameter.Text) = 0 Or CSng(txtLength.Text) = 0) Then
                 frmActStat.action_status("Set RHT Diameter and Length to non zero values", 300)
