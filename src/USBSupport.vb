@@ -118,6 +118,8 @@ Module USBSupport
 
         ' Must run before check_USB_connect, which only scans once CommName is set.
         set_app_ID()
+        ' A drive attached before the start is found before the start's meter check runs.
+        is_USB_connected()
 
     End Sub
 
