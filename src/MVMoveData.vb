@@ -15,8 +15,7 @@ Module MVMoveData
     'column selector
     Public Const MA_SCALE As Integer = 1
     ''' <summary>
-    ''' V_SCALE also covers pulse and strain tables. excel_out tests the literals 1 and 2 for the
-    ''' same meaning, so these values have to stay as they are.
+    ''' V_SCALE also covers pulse and strain tables.
     ''' </summary>
     Public Const V_SCALE As Integer = 2
 
@@ -881,10 +880,9 @@ Module MVMoveData
             ModeStr = "Strain Mode"
             TempStr = "Strain Mode"
             TempStr1 = "Strain Mode"
-            ' 1 and 2 here mean MA_SCALE and V_SCALE. Strain uses the voltage grids for both
-            ' tables.
-            ScaleType = 2
-            ScaleTypeCHB = 2
+            ' Strain uses the voltage grids for both tables.
+            ScaleType = V_SCALE
+            ScaleTypeCHB = V_SCALE
 
         ElseIf (MeterType_DUAL() And Not MeterType_PULSE()) Then
 
@@ -892,19 +890,19 @@ Module MVMoveData
 
             If MVConfig.radCurrentInput.Checked Then
                 TempStr = "Current Mode"
-                ScaleType = 1
+                ScaleType = MA_SCALE
             Else
                 TempStr = "Voltage Mode"
-                ScaleType = 2
+                ScaleType = V_SCALE
             End If
 
             ' Set ScaleType(CHB) based on meter type, dual HVI etc.
             If MVConfig.radCHBCurrentInput.Checked Then
                 TempStr1 = "Current Mode"
-                ScaleTypeCHB = 1
+                ScaleTypeCHB = MA_SCALE
             Else
                 TempStr1 = "Voltage Mode"
-                ScaleTypeCHB = 2
+                ScaleTypeCHB = V_SCALE
             End If
 
         ElseIf (MeterType_DUAL() And MeterType_PULSE()) Then
@@ -913,30 +911,30 @@ Module MVMoveData
             ModeStr = "Dual Mode"
             TempStr = "Pulse Mode"
             TempStr1 = "Pulse Mode"
-            ScaleType = 2
+            ScaleType = V_SCALE
 
         ElseIf Not MeterType_PULSE() Then
             If MVConfig.radCurrentInput.Checked Then
                 'mA mode
                 ModeStr = "Current Mode"
                 TempStr = "Current Mode"
-                ScaleType = 1
+                ScaleType = MA_SCALE
                 TempStr1 = "Current Mode"
-                ScaleTypeCHB = 1
+                ScaleTypeCHB = MA_SCALE
             Else
                 ' Voltage input mode
                 ModeStr = "Voltage Mode"
                 TempStr = "Voltage Mode"
-                ScaleType = 2
+                ScaleType = V_SCALE
                 TempStr1 = "Voltage Mode"
-                ScaleTypeCHB = 2
+                ScaleTypeCHB = V_SCALE
             End If
         Else
             'pulse input
             ModeStr = "Pulse Mode"
             TempStr = "Pulse Mode"
             ' Pulse tables live in dgvPriVScale, the same grid excel_in loads them into.
-            ScaleType = 2
+            ScaleType = V_SCALE
         End If
 
         ' all scales at top level are level 1 scales
@@ -969,7 +967,7 @@ Module MVMoveData
             xlsSheet.Cells(StartOffset, 1) = colNum
 
             For I = 2 To 3
-                If ScaleType = 1 Then
+                If ScaleType = MA_SCALE Then
                     ' Sheet column 2 takes grid cell 0, the input, and column 3 takes grid cell 1,
                     ' the display.
                     xlsSheet.Cells(StartOffset, I) = MVConfig.dgvPrimaryScale.Rows(colNum - 1).Cells(I - 2).Value
@@ -1032,7 +1030,7 @@ Module MVMoveData
                 xlsSheet.Cells(StartOffset, 1) = colNum
 
                 For I = 2 To 3
-                    If ScaleTypeCHB = 1 Then
+                    If ScaleTypeCHB = MA_SCALE Then
                         xlsSheet.Cells(StartOffset, I) = MVConfig.dgvPV2Scale.Rows(colNum - 1).Cells(I - 2).Value
                     Else
                         xlsSheet.Cells(StartOffset, I) = MVConfig.dgvPV2VScale.Rows(colNum - 1).Cells(I - 2).Value
