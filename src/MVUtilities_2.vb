@@ -1583,10 +1583,10 @@ Module MVUtilities_2
       i = get_dataframe_index(sReqString)                   'get data index
       Select Case ActiveData(i).ByteValue(0)
         Case 0
-          'if input mode is MA then PD7000
+          'if input mode is RTD or TC then PD7000
           sReqString = "InputMode"
           i = get_dataframe_index(sReqString)                   'get data index
-          If (get_reg_map_ID(ActiveData(i).ByteValue(0)) = 34) Or (get_reg_map_ID(ActiveData(i).ByteValue(0)) = 35) Then
+          If (ActiveData(i).ByteValue(1) = 34) Or (ActiveData(i).ByteValue(1) = 35) Then
             locMeterModel = 7000
           Else
             locMeterModel = 6000

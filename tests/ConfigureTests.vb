@@ -266,6 +266,23 @@ Public Class ConfigureTests
         System.IO.File.Delete(file)
     End Sub
 
+    ''' <summary>A file with no model number: an RTD or TC input mode makes it a PD7000 file.</summary>
+    <Fact>
+    Public Sub Configuration_file_without_a_model_number_loads_on_the_temperature_meter()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "configure-test.MVP")
+        Dim cf As MVConfig = configure(6)
+        Assert.Equal(35, data("InputMode").ByteValue(1))
+        Array.Clear(data("IntMeterType").ByteValue, 0, 2)
+        data("MeterModelRes").ByteValue(0) = 0
+        System.IO.File.Delete(file)
+        answer_dialog(file)
+        cf.SaveConfigurationToolStripMenuItem.PerformClick()
+        answer_dialog(file)
+        cf.ReadConfigFileToolStripMenuItem.PerformClick()
+        Assert.Equal("Meter data loaded from file", cf.txtConfigStatus.Text)
+        System.IO.File.Delete(file)
+    End Sub
+
     <Fact>
     Public Sub Saved_defaults_come_back_with_load_defaults()
         Dim file As String = Path.Combine(Dir, "Meter Data", "Meter0__Default_file__.dft")
