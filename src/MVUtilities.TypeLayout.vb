@@ -258,6 +258,7 @@ Partial Module MVUtilities
         MVConfig.radCurrentInput.Visible = False
         MVConfig.radCurrentInput.Visible = False
         MVConfig.radCurrentInput.Enabled = True
+        MVConfig.radCurrentInput.Text = "Current (mA)"
         MVConfig.radVoltageInput.Visible = False
         MVConfig.radVoltageInput.Visible = False
         MVConfig.radVoltageInput.Enabled = True
@@ -267,6 +268,7 @@ Partial Module MVUtilities
         MVConfig.radCHBVoltageInput.Visible = False
         MVConfig.radCHBVoltageInput.Visible = False
         MVConfig.radCHBVoltageInput.Enabled = True
+        MVConfig.radCHBVoltageInput.Text = "Voltage (V)"
         MVConfig.radCHBPulseIn.Visible = False
         MVConfig.radCHBPulseIn.Visible = False
 

@@ -131,6 +131,14 @@ Public Class ConfigureTests
         Assert.Equal(&H80, data("InputMode").ByteValue(0) And &H80)
         cf.cboDegC_F.SelectedIndex = 0
         Assert.Equal(0, data("InputMode").ByteValue(0) And &H80)
+
+        ' The dual HVI meter's Amps label does not stay on a process meter's current button.
+        cf.ChangeMeterTypeToolStripMenuItem.PerformClick()
+        cf = configure(9)
+        cf.ChangeMeterTypeToolStripMenuItem.PerformClick()
+        cf = configure(0)
+        Assert.Equal("Current (mA)", cf.radCurrentInput.Text)
+        Assert.True(cf.radCurrentInput.Enabled)
     End Sub
 
     <Fact>
