@@ -143,6 +143,7 @@ Module USBSupport
                 SerialSupport.open_port()
             End If
         End If
+        is_USB_connected = USBConnect
 
     End Function
 

@@ -73,6 +73,7 @@ Public Class UsbTests
                        MyProject.Forms.MVStartup.Show()
                        Assert.True(pump_until(Function() MyProject.Forms.MVConfig.Visible, 30))
                        Assert.Equal("USB Connection", MyProject.Forms.MVStartup.ToolStripMenuItem1.Text)
+                       Assert.True(USBSupport.is_USB_connected())
                        Assert.Equal("Data from Meter", MyProject.Forms.MVConfig.txtDataFileName.Text)
                        Assert.Equal(4, MyProject.Forms.MVStartup.cboMeterType.SelectedIndex)
                        Assert.DoesNotContain("Meter connection or port setup", MyProject.Forms.MVStatus.txtStatus.Text)
