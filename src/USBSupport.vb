@@ -66,6 +66,7 @@ Module USBSupport
     Public USBreader As BinaryReader
     Public USBwriter As BinaryWriter
     Public USBDataBuf() As Byte
+    Private USBReqBuf() As Byte
     Public USBBuildOnly As UInt16
     Public USBOutIndex As Integer
     Public USBOutPacCount As Integer
@@ -169,10 +170,14 @@ Module USBSupport
             Try
                 write_com_log_string(USBOutIndex.ToString, "End Xmit OutCount")
                 write_com_log_string(USBInCount.ToString, "End Xmit InCount")
-                ' FileMode.Create truncates the file, so each write replaces the whole request
-                ' with the full USBDataBuf.
+                ' The first write keeps a copy of the request: a reply read into USBDataBuf takes
+                ' its place before a retry. FileMode.Create truncates the file, so each write
+                ' replaces the whole file with the request.
+                If SerialSupport.MVPXmitRetryCount = USB_RETRY_COUNT Then
+                    USBReqBuf = USBDataBuf.Clone()
+                End If
                 USBwriter = New BinaryWriter(File.Open(CommDriveLetter & CommFileName, FileMode.Create, FileAccess.Write, FileShare.None))
-                USBwriter.Write(USBDataBuf)
+                USBwriter.Write(USBReqBuf)
                 USBwriter.Flush()
                 USBwriter.Close()
 

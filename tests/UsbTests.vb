@@ -89,6 +89,50 @@ Public Class UsbTests
         MyProject.Forms.MVStartup.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' An error packet while retries remain: the request goes out again, not the reply. The test
+    ''' answers the request file itself, in a folder that stands for the drive.
+    ''' </summary>
+    <Fact>
+    Public Sub An_error_reply_is_retried_with_the_request()
+        Dim serial As SerialSupport = MyProject.Forms.SerialSupport
+        Dim drive As String = IO.Path.Combine(IO.Path.GetTempPath(), "MACOMM-" & Guid.NewGuid().ToString("N"))
+        Dim file As String = IO.Path.Combine(drive, "MODCOMM.bin")
+        IO.Directory.CreateDirectory(drive)
+        Try
+            USBSupport.set_app_ID()
+            USBSupport.CommDriveLetter = drive & IO.Path.DirectorySeparatorChar
+            USBSupport.USBDataBufSize = USBSupport.USB_DEF_BUF_SIZE
+            ReDim USBSupport.USBDataBuf(USBSupport.USBDataBufSize)
+            ' One packet to address 247: read 1 register from 10.
+            USBSupport.USBDataBuf(32) = 1
+            USBSupport.USBDataBuf(34) = 247
+            Array.Copy(New Byte() {3, 0, 10, 0, 1}, 0, USBSupport.USBDataBuf, 35, 5)
+            Dim request() As Byte = CType(USBSupport.USBDataBuf.Clone(), Byte())
+            serial.SendStatus = SerialSupport.SEND_STATUS.SS_WF_RESPONSE
+            serial.MVPXmitRetryCount = USBSupport.USB_RETRY_COUNT
+            serial.MVPXmitDelay = 0
+            USBSupport.USB_send_rec()
+            Assert.Equal(request, IO.File.ReadAllBytes(file))
+
+            ' The meter answers with an error packet: function 3 with &H80 added, exception code 2.
+            Dim reply() As Byte = CType(request.Clone(), Byte())
+            reply(2) = 1 : reply(35) = &H83 : reply(36) = 2
+            IO.File.WriteAllBytes(file, reply)
+            For tick As Integer = 1 To 2 * USBSupport.USB_RETRY_TIME
+                If serial.MVPXmitRetryCount < USBSupport.USB_RETRY_COUNT - 1 Then Exit For
+                USBSupport.USB_send_rec()
+            Next
+            Assert.Equal(USBSupport.USB_RETRY_COUNT - 2, serial.MVPXmitRetryCount)
+            Assert.Equal(request, IO.File.ReadAllBytes(file))
+        Finally
+            serial.SendStatus = SerialSupport.SEND_STATUS.SS_IDLE
+            serial.MVPXmitRetryCount = 0
+            USBSupport.CommDriveLetter = ""
+            IO.Directory.Delete(drive, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Removing_the_drive_at_the_start_window_goes_back_to_the_serial_line()
         with_drive(Sub(dump)
