@@ -22,6 +22,7 @@ Public Class MVStartup
     Public CheckMTypeStatus As CHK_MTYPE
     Public SSFontSource() As String
     Public SSFont As PrivateFontCollection
+    Private SSFontMemory As New List(Of IntPtr)
     Public AssmVersionStr As String
     Public VersionULong As ULong
 
@@ -44,6 +45,18 @@ Public Class MVStartup
         FileOpen(4, Application.StartupPath & "\MAStartup.bin", OpenMode.Binary)
         FilePut(4, MVStartupState)
         FileClose(4)
+    End Sub
+
+    Private Sub MVStartup_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        ' The font collection goes first, then the memory its fonts were read from. Disposed
+        ' is raised again by a second Dispose, so each block is freed once.
+        If SSFont IsNot Nothing Then
+            SSFont.Dispose()
+        End If
+        For Each fontPointer As IntPtr In SSFontMemory
+            Marshal.FreeHGlobal(fontPointer)
+        Next
+        SSFontMemory.Clear()
     End Sub
 
     Private Sub MVStartup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -1073,7 +1086,9 @@ Public Class MVStartup
                 AddFontMemResourceEx(fontPointer, fontdata.Length, 0, ff)
             Catch ex As DllNotFoundException
             End Try
-            Marshal.FreeHGlobal(fontPointer)
+            ' The collection reads the font from this memory for as long as it is used, so the
+            ' memory is freed only with the form.
+            SSFontMemory.Add(fontPointer)
         Next LoopCnt
 
         Return Font
