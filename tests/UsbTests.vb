@@ -105,9 +105,9 @@ Public Class UsbTests
             USBSupport.USBDataBufSize = USBSupport.USB_DEF_BUF_SIZE
             ReDim USBSupport.USBDataBuf(USBSupport.USBDataBufSize)
             ' One packet to address 247: read 1 register from 10.
-            USBSupport.USBDataBuf(32) = 1
-            USBSupport.USBDataBuf(34) = 247
-            Array.Copy(New Byte() {3, 0, 10, 0, 1}, 0, USBSupport.USBDataBuf, 35, 5)
+            USBSupport.USBDataBuf(USBSupport.USB_PAC_COUNT_INDEX) = 1
+            USBSupport.USBDataBuf(USBSupport.USB_METER_ADDR_INDEX) = 247
+            Array.Copy(New Byte() {3, 0, 10, 0, 1}, 0, USBSupport.USBDataBuf, USBSupport.USB_DATA_START_INDEX, 5)
             Dim request() As Byte = CType(USBSupport.USBDataBuf.Clone(), Byte())
             serial.SendStatus = SerialSupport.SEND_STATUS.SS_WF_RESPONSE
             serial.MVPXmitRetryCount = USBSupport.USB_RETRY_COUNT
@@ -117,7 +117,9 @@ Public Class UsbTests
 
             ' The meter answers with an error packet: function 3 with &H80 added, exception code 2.
             Dim reply() As Byte = CType(request.Clone(), Byte())
-            reply(2) = 1 : reply(35) = &H83 : reply(36) = 2
+            reply(USBSupport.USB_RESP_STAT_INDEX) = 1
+            reply(USBSupport.USB_DATA_START_INDEX) = &H83
+            reply(USBSupport.USB_DATA_START_INDEX + 1) = 2
             IO.File.WriteAllBytes(file, reply)
             For tick As Integer = 1 To 2 * USBSupport.USB_RETRY_TIME
                 If serial.MVPXmitRetryCount < USBSupport.USB_RETRY_COUNT - 1 Then Exit For
